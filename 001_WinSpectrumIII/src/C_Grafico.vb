@@ -1,5 +1,9 @@
 Public Class C_Grafico
 
+  Public Enum MODEO_GR
+    OSCILOSCOPIO = 0
+  End Enum
+
   Public Enum tipo1
     todo = 0
     puntasMarkers = 1
@@ -88,7 +92,7 @@ Public Class C_Grafico
         ' CInt rounds the axis factors to whole numbers, with halves going to even, so a factor of
         ' 0.5 or less gives a zero-width or zero-height bitmap. The constructor then throws, the
         ' error is logged and Nothing is returned.
-        bmp = New Bitmap(w * CInt(xAxis), h * CInt(yAxis), Imaging.PixelFormat.Format16bppRgb565)
+        bmp = New Bitmap(w * CInt(xAxis), h * CInt(yAxis), Imaging.PixelFormat.Format32bppRgb)
 
         gr = Graphics.FromImage(bmp)
         gr.SmoothingMode = Drawing.Drawing2D.SmoothingMode.HighQuality

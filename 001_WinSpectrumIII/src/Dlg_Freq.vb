@@ -709,7 +709,7 @@ Public Class Dlg_Freq
             tinySA()
 
             '201104 Use Safe
-            If Viewer.bExit = False Then
+            If WinSpectrum_III.bExit = False Then
                 WinSpectrum_III.BtnScanShared(mi, e, "")
                 WinSpectrum_III.BtnScanShared(mi, e, "")
             End If

@@ -186,7 +186,7 @@ Public Class Dlg_Palette
         ' With no graph object, the background image is left unchanged and only the colours below
         ' are set.
         If WinSpectrum_III.grf IsNot Nothing Then
-            WinSpectrum_III.grf.SetParameters(False, WinSpectrum_III.objFreq.startFr, WinSpectrum_III.objFreq.stopFr, WinSpectrum_III.objFreq.maxGanancia, WinSpectrum_III.objFreq.minGanancia, 0, 1, 1, Graph.MODEO_GR.OSCILOSCOPIO)
+            WinSpectrum_III.grf.SetParameters(False, WinSpectrum_III.objFreq.startFr, WinSpectrum_III.objFreq.stopFr, WinSpectrum_III.objFreq.maxGanancia, WinSpectrum_III.objFreq.minGanancia, 0, 1, 1, C_Grafico.MODEO_GR.OSCILOSCOPIO)
             mi.PictureBox0.BackgroundImage = WinSpectrum_III.grf.GetBackground(mi.PictureBox0.Width, mi.PictureBox0.Height, True, WinSpectrum_III.objFreq, True)
         End If
 

@@ -11,14 +11,14 @@ Imports System.Windows.Forms
 <Synchronization()> Public Class RS232
 
     Private nom As String
-    Private frm1 As Viewer
+    Private frm1 As WinSpectrum_III
     Public Shared bErr1 As Boolean = False
     Public Shared xj As New Xj_Jh
     Public Shared inBuf As New miBuffer(128)
     Public Shared outBuf As New miBuffer(128)
     Public Shared COMport As String = ""
 
-    Sub New(frm1 As Viewer)
+    Sub New(frm1 As WinSpectrum_III)
         Me.frm1 = frm1
     End Sub
 

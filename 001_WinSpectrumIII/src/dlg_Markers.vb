@@ -366,8 +366,8 @@ Public Class dlg_Markers
                 If ctrl.Name.ToLower.StartsWith("lbl") Then
                     Continue For
                 End If
-                CType(ctrl, ComboBox).SelectedValue = mDelta.marker2 + 1
-                CType(vMkrTxt(0), ComboBox).SelectedValue = mDelta.marker2 + 1
+                ' Each combo lists every marker but its own, so the index skips marker i.
+                CType(ctrl, ComboBox).SelectedIndex = If(mDelta.marker2 < i, mDelta.marker2 + 1, mDelta.marker2)
             Next
         Next
     End Sub
@@ -392,7 +392,9 @@ Public Class dlg_Markers
 
                 Dim cbbx As ComboBox = CType(vMkrCbox(i), ComboBox)
                 If cbbx.SelectedIndex > 0 Then
-                    objFreq.lstDelta.Add(New Delta(i, cbbx.SelectedIndex))
+                    ' The tag is the combo's marker; its items skip that marker.
+                    Dim iMkr As Integer = CInt(cbbx.Tag)
+                    objFreq.lstDelta.Add(New Delta(iMkr, If(cbbx.SelectedIndex <= iMkr, cbbx.SelectedIndex - 1, cbbx.SelectedIndex)))
                 End If
             Next
         Catch ex As Exception

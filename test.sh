@@ -1,0 +1,34 @@
+#!/usr/bin/env bash
+# Installs what is missing (Debian's mono-complete, xvfb, gcc), builds everything and runs all
+# tests under Mono and Xvfb. Ends with a line "N passed, N failed"; fails when a test fails.
+set -eu
+cd "$(dirname "$0")"
+need=""
+command -v mono >/dev/null || need="$need mono-complete"
+command -v Xvfb >/dev/null || need="$need xvfb"
+command -v gcc >/dev/null || need="$need gcc"
+if [ -n "$need" ]; then
+  apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
+fi
+dotnet build WinSpectrumIII.slnx -c Release -nologo -v q
+out=tests/WinSpectrumIII.Tests/bin/Release/net48
+for d in 001_WinSpectrumIII/src/bin/Release/net48 "$out"; do
+  gcc -shared -fPIC -O2 -o "$d/libkernel32stub.so" stubs/kernel32.c
+done
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  xvfb=$!
+  trap 'kill $xvfb' EXIT
+  export DISPLAY=:97
+  sleep 1
+fi
+cd "$out"
+MONO_IOMAP=all mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+  WinSpectrumIII.Tests.dll -parallel none -noshadow -xml results.xml || true
+python3 - <<'PY'
+import sys, xml.etree.ElementTree as ET
+a = ET.parse('results.xml').getroot().find('assembly')
+passed, failed = int(a.get('passed')), int(a.get('failed')) + int(a.get('errors', 0))
+print(f'{passed} passed, {failed} failed')
+sys.exit(1 if failed or passed == 0 else 0)
+PY

@@ -1,0 +1,232 @@
+''' <summary>
+''' The main window and its dialogs, driven through their controls.
+''' </summary>
+Public Class WindowTests
+
+    <Fact>
+    Sub Window_starts_with_its_grid()
+        Using w As Spectrum = OpenWindow()
+            Dim bmp As Bitmap = CType(w.PictureBox0.BackgroundImage, Bitmap)
+            Assert.NotNull(bmp)
+            ' A horizontal grid line runs along the top of the grid.
+            Assert.NotEqual(Spectrum.paleta.graphBKGND.ToArgb, bmp.GetPixel(CInt(Spectrum.grf.xLeft) + 20, CInt(Spectrum.grf.yTop)).ToArgb)
+            Assert.Equal(Spectrum.objFreq.startFr, Spectrum.grf.xi)
+            Assert.True(w.rctMkr(5).Width > 0)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Frequency_dialog_start_stop_and_center_span_change_the_graph()
+        Using w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            Assert.True(dlg.Visible)
+            dlg.RbMHz.Checked = True
+            dlg.RbMHz2.Checked = True
+            dlg.TbStartFr.Text = "10"
+            dlg.TbStopFr.Text = "20"
+            LoseFocus(dlg.TbStopFr)
+            Assert.Equal(15000000.0, Spectrum.objFreq.Center)
+            Assert.Equal(10000000.0, Spectrum.objFreq.BW)
+            dlg.OK_Button.PerformClick()
+            Assert.False(dlg.Visible)
+            Assert.Equal(10000000.0, Spectrum.grf.xi)
+            Assert.Equal(20000000.0, Spectrum.grf.xf)
+
+            ' Reopened, the same dialog; center and span give start and stop.
+            Assert.Same(dlg, OpenFreq(w))
+            dlg.RbMHz3.Checked = True
+            dlg.RbMHz4.Checked = True
+            dlg.TbCenterFreq.Text = "100"
+            dlg.TbBW.Text = "20"
+            LoseFocus(dlg.TbBW)
+            Assert.Equal(90000000.0, Spectrum.objFreq.startFr)
+            Assert.Equal(110000000.0, Spectrum.objFreq.stopFr)
+            dlg.BtnApply.PerformClick()
+            Assert.Equal(90000000.0, Spectrum.grf.xi)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Frequency_dialog_shift_levels_and_normalization()
+        Using w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            Dim start As Double = Spectrum.objFreq.startFr
+            dlg.RbShiftMHz.Checked = True
+            dlg.NumShift.Value = 2
+            dlg.BtnShiftPlus.PerformClick()
+            Assert.Equal(start + 2000000.0, Spectrum.objFreq.startFr)
+            Assert.Equal(start + 2000000.0, Spectrum.grf.xi)
+            dlg.BtnShiftMinus.PerformClick()
+            Assert.Equal(start, Spectrum.objFreq.startFr)
+
+            dlg.tbUp.Text = "-10"
+            dlg.tbBottom.Text = "-90"
+            LoseFocus(dlg.tbUp)
+            Assert.Equal(-10.0, Spectrum.grf.yi)
+            Assert.Equal(-90.0, Spectrum.grf.yf)
+
+            dlg.CBoxNormalization.SelectedItem = "dB"
+            Assert.Equal("dB", Spectrum.objFreq.Normalization)
+            Assert.Equal(-110.0, Spectrum.grf.yf)
+            Assert.Equal(0.0, Spectrum.grf.yi)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Frequency_dialog_refuses_bad_values_with_their_message()
+        Using w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            Dim start As Double = Spectrum.objFreq.startFr
+            dlg.TbStartFr.Text = "abc"
+            LoseFocus(dlg.TbStartFr)
+            Assert.Equal(String.Format(Msg.GetMessage(22), "abc"), dlg.LblMsg.Text)
+            Assert.Equal(start, Spectrum.objFreq.startFr)
+
+            dlg.RbMHz.Checked = True
+            dlg.RbMHz2.Checked = True
+            dlg.TbStartFr.Text = "30"
+            dlg.TbStopFr.Text = "20"
+            LoseFocus(dlg.TbStartFr)
+            Assert.Equal(Msg.GetMessage(24), dlg.LblMsg.Text)
+            Assert.Equal(start, Spectrum.objFreq.startFr)
+
+            Dim up As Double = Spectrum.objFreq.maxGanancia
+            dlg.tbUp.Text = "-100"
+            dlg.tbBottom.Text = "-20"
+            LoseFocus(dlg.tbBottom)
+            Assert.Equal(Msg.GetMessage(50), dlg.LblMsg.Text)
+            Assert.Equal(up, Spectrum.grf.yi)
+        End Using
+    End Sub
+
+    Shared Function OpenMarkers() As dlg_Markers
+        Dim dlg As New dlg_Markers
+        dlg.Show()
+        WaitFor(Function() dlg.TbFreq.Text <> "")
+        Return dlg
+    End Function
+
+    Shared Function Row(dlg As dlg_Markers, name As String, i As Integer) As Control
+        Return dlg.Controls.Find(If(i = 0, name, name & i), True).First
+    End Function
+
+    <Fact>
+    Sub Markers_find_the_peak_and_draw_their_readouts()
+        Using w As Spectrum = OpenWindow()
+            Spectrum.objFreq.ptG = Trace(5000000.0, 30000000.0, 251, 12000000.0, -40)
+            Using dlg As dlg_Markers = OpenMarkers()
+                dlg.CBoxOnOff.SelectedItem = "Peak"
+                dlg.rbMHz.Checked = True
+                dlg.TbFreq.Text = "11.5"
+                dlg.NumTolerance.Value = 10
+                dlg.OK_Button.PerformClick()
+            End Using
+            Dim mk As Marker = Spectrum.objFreq.vMarkers(0)
+            Assert.Equal(MarkerType.peak, mk.Tipo)
+            Assert.Equal(11500000.0, mk.InitialFr)
+            Spectrum.BG()
+            Assert.Equal(12000000.0, mk.Freq)
+            Assert.Equal(-40.0, mk.mkrGain)
+            ' The readout of marker 1 is drawn in its colour.
+            Dim bmp As Bitmap = CType(w.PictureBox0.BackgroundImage, Bitmap)
+            Dim r As RectangleF = w.rctMkr(0)
+            Assert.Contains(Spectrum.paleta.marker(0).ToArgb, Enumerable.Range(CInt(r.Left), CInt(r.Width)).SelectMany(
+                            Function(x) Enumerable.Range(CInt(r.Top), 16).Select(Function(y) bmp.GetPixel(x, y).ToArgb)))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Delta_between_two_markers()
+        Using w As Spectrum = OpenWindow()
+            Spectrum.objFreq.ptG = Trace(5000000.0, 30000000.0, 251, 12000000.0, -40)
+            Using dlg As dlg_Markers = OpenMarkers()
+                dlg.CBoxOnOff.SelectedItem = "Peak"
+                dlg.TbFreq.Text = "12"
+                CType(Row(dlg, "CBoxOnOff", 2), ComboBox).SelectedItem = "Frequency"
+                Row(dlg, "TbFreq", 2).Text = "20"
+                ' Marker 3's list is Off, 1, 2, 4, ...: index 1 is marker 1.
+                CType(Row(dlg, "CBoxDelta", 2), ComboBox).SelectedIndex = 1
+                dlg.OK_Button.PerformClick()
+            End Using
+            Dim d As Delta = Spectrum.objFreq.lstDelta.Single
+            Assert.Equal(2, d.marker1)
+            Assert.Equal(0, d.marker2)
+            Spectrum.BG()
+            Dim bmp As Bitmap = CType(w.PictureBox0.BackgroundImage, Bitmap)
+            Assert.Contains(Spectrum.paleta.marker(2).ToArgb, Enumerable.Range(2, 200).Select(Function(x) bmp.GetPixel(x, 18).ToArgb))
+
+            ' Reopened, the dialog shows the delta and keeps it.
+            Using dlg As dlg_Markers = OpenMarkers()
+                Assert.Equal(1, CType(Row(dlg, "CBoxDelta", 2), ComboBox).SelectedIndex)
+                dlg.OK_Button.PerformClick()
+            End Using
+            Assert.Equal(2, Spectrum.objFreq.lstDelta.Single.marker1)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Palette_OK_applies_and_Cancel_restores()
+        Using w As Spectrum = OpenWindow()
+            OnDialog(Of Dlg_Palette)(Sub(d)
+                                         d.paleta.grafica = Color.Red
+                                         d.paleta.colorFondo = Color.Yellow
+                                         d.OK_Button.PerformClick()
+                                     End Sub)
+            w.BtnPalette.PerformClick()
+            Assert.Equal(Color.Red.ToArgb, Spectrum.paleta.grafica.ToArgb)
+            Assert.Equal(Color.Yellow.ToArgb, w.PictureBox0.BackColor.ToArgb)
+
+            OnDialog(Of Dlg_Palette)(Sub(d)
+                                         d.paleta.grafica = Color.Green
+                                         d.BtnApply.PerformClick()
+                                         Assert.Equal(Color.Green.ToArgb, Spectrum.paleta.grafica.ToArgb)
+                                         d.Cancel_Button.PerformClick()
+                                     End Sub)
+            w.BtnPalette.PerformClick()
+            Assert.Equal(Color.Red.ToArgb, Spectrum.paleta.grafica.ToArgb)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Stock_stores_loads_and_deletes_settings()
+        Using w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            dlg.BtnStock.PerformClick()
+            Dim stock As Dlg_Stock = Application.OpenForms.OfType(Of Dlg_Stock).Single
+            stock.BtnStore.PerformClick()
+            Dim stored As Double = Spectrum.objFreq.startFr
+            Assert.Equal(1, Global.WinSpectrum_III.My.MySettings.Default.Frequency.Count)
+
+            dlg.RbShiftMHz.Checked = True
+            dlg.NumShift.Value = 3
+            dlg.BtnShiftPlus.PerformClick()
+            Assert.Equal(stored + 3000000.0, Spectrum.objFreq.startFr)
+
+            stock.LstStock.SelectedIndex = 0
+            stock.BtnLoad.PerformClick()
+            Assert.Equal(stored, Spectrum.objFreq.startFr)
+            Assert.Equal(stored, Spectrum.grf.xi)
+
+            stock.BtnDelete.PerformClick()
+            Assert.Equal(0, Global.WinSpectrum_III.My.MySettings.Default.Frequency.Count)
+            Assert.Equal(0, stock.LstStock.Items.Count)
+            stock.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Settings_are_kept_across_a_restart()
+        Using w As Spectrum = OpenWindow()
+            Spectrum.objFreq.startFr = 7000000.0
+            Spectrum.objFreq.bRaw = True
+            Spectrum.paleta.grafica = Color.Purple
+            w.Close()
+        End Using
+        Using w As Spectrum = OpenWindow(True)
+            Assert.Equal(7000000.0, Spectrum.objFreq.startFr)
+            Assert.True(Spectrum.objFreq.bRaw)
+            Assert.Equal(Color.Purple.ToArgb, Spectrum.paleta.grafica.ToArgb)
+            Assert.Equal(New Palette().ToString, Global.WinSpectrum_III.My.MySettings.Default.PaletteOriginal)
+        End Using
+    End Sub
+End Class
