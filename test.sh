@@ -10,7 +10,7 @@ command -v gcc >/dev/null || need="$need gcc"
 if [ -n "$need" ]; then
   apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
 fi
-dotnet build WinSpectrumIII.slnx -c Release -nologo -v q
+dotnet build WinSpectrumIII.slnx -c Release -nologo -v q -clp:ErrorsOnly
 out=tests/WinSpectrumIII.Tests/bin/Release/net48
 for d in 001_WinSpectrumIII/src/bin/Release/net48 "$out"; do
   gcc -shared -fPIC -O2 -o "$d/libkernel32stub.so" stubs/kernel32.c

@@ -889,6 +889,7 @@ Public Class Dlg_Freq
         If Not WinSpectrum_III.bInit Then
             Exit Sub
         End If
+        bSendAttenuate = (WinSpectrum_III.objFreq.Attenuate <> CB_Attenuate.SelectedItem.ToString)
         WinSpectrum_III.objFreq.Attenuate = CB_Attenuate.SelectedItem.ToString
     End Sub
 

@@ -158,6 +158,6 @@ Module Program
         For i As Integer = 1 To 12
             noise += rnd.NextDouble - 0.5
         Next
-        Return 10 * Math.Log10(power) + noise * 2 * Math.Sqrt(vbw / repeat)
+        Return 10 * Math.Log10(power) + noise * Math.Sqrt(vbw / repeat)
     End Function
 End Module

@@ -88,6 +88,7 @@ Module Helpers
                     Return seen.Count >= count OrElse w.LblSeconds.Text = Msg.GetMessage(97)
                 End Function, 20)
         w.BtnScan.PerformClick()
+        Application.DoEvents()
         Return Spectrum.objFreq.ptG
     End Function
 End Module
