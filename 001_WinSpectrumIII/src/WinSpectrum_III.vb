@@ -44,7 +44,7 @@ Public Class WinSpectrum_III
     Public PID As UInteger = &H5740
     Public DP As New USBClass.DeviceProperties
 
-    ' Made at its first opening, once objFreq is there; closing it only hides it.
+    ' Closing it only hides it.
     Public dlgFreq As Dlg_Freq
     ' The window that the shared methods draw on
     Shared frm As WinSpectrum_III
@@ -63,6 +63,10 @@ Public Class WinSpectrum_III
         Try
             bClosing = False
             bExit = False
+            ' The frequency dialog's designer values reach objFreq through its handlers, so it is
+            ' made on a new Frequency, before the settings are read.
+            objFreq = New Frequency
+            dlgFreq = New Dlg_Freq
             With My.Settings
                 Me.SetBounds(CInt(.Left), CInt(.Top), Math.Max(CInt(.Width), MinimumSize.Width), Math.Max(CInt(.Height), MinimumSize.Height))
                 Me.WindowState = CType([Enum].Parse(GetType(FormWindowState), .WindowState), FormWindowState)
@@ -235,7 +239,6 @@ Public Class WinSpectrum_III
     End Sub
 
     Private Sub BtnFreq_Click(sender As Object, e As EventArgs) Handles BtnFreq.Click
-        If dlgFreq Is Nothing Then dlgFreq = New Dlg_Freq
         dlgFreq.mi = Me
         dlgFreq.Owner = Me
         dlgFreq.InitLanguage()
@@ -356,20 +359,21 @@ Public Class WinSpectrum_III
 
     ''' <summary>
     ''' Sends a command and returns what the device answered before its prompt, Nothing when it
-    ''' stops answering.
+    ''' stops answering. What is left of an earlier answer, before the echo of this command, is
+    ''' passed over.
     ''' </summary>
     Function Command(rs As RS232, cmd As String) As String
         rs.Write(System.Text.Encoding.ASCII.GetBytes(cmd & vbCr))
-        Dim lst As New List(Of Byte)
+        Dim sb As New System.Text.StringBuilder
         Dim b(0) As Byte
+        Dim iEcho As Integer = -1
         Do
             If rs.Read(b) = 0 Then Return Nothing
-            lst.Add(b(0))
-        Loop Until lst.Count >= 4 AndAlso lst(lst.Count - 4) = AscW("c"c) AndAlso lst(lst.Count - 3) = AscW("h"c) AndAlso lst(lst.Count - 2) = AscW(">"c) AndAlso lst(lst.Count - 1) = AscW(" "c)
-        Dim s As String = System.Text.Encoding.GetEncoding(28591).GetString(lst.ToArray, 0, lst.Count - 4)
+            sb.Append(ChrW(b(0)))
+            If iEcho < 0 AndAlso b(0) = 10 Then iEcho = sb.ToString.LastIndexOf(cmd & vbCrLf)
+        Loop Until iEcho >= 0 AndAlso sb.Length >= 4 AndAlso sb.ToString(sb.Length - 4, 4) = "ch> "
         ' The device echoes the command on the first line.
-        Dim i As Integer = s.IndexOf(vbLf)
-        Return If(i < 0, "", s.Substring(i + 1))
+        Return sb.ToString(iEcho + cmd.Length + 2, sb.Length - 4 - iEcho - cmd.Length - 2)
     End Function
 
     ''' <summary>

@@ -20,6 +20,9 @@ Public Class WindowTests
         Using w As Spectrum = OpenWindow()
             Dim dlg As Dlg_Freq = OpenFreq(w)
             Assert.True(dlg.Visible)
+            ' Opening it leaves the settings as they were.
+            Assert.Equal(450, Spectrum.objFreq.nPts)
+            Assert.Equal(Spectrum.objFreq.ToString, Frequency.CopyFrom(New Frequency).ToString)
             dlg.RbMHz.Checked = True
             dlg.RbMHz2.Checked = True
             dlg.TbStartFr.Text = "10"
@@ -220,12 +223,14 @@ Public Class WindowTests
             Spectrum.objFreq.startFr = 7000000.0
             Spectrum.objFreq.bRaw = True
             Spectrum.paleta.grafica = Color.Purple
+            w.SplitContainer1.SplitterDistance = 300
             w.Close()
         End Using
         Using w As Spectrum = OpenWindow(True)
             Assert.Equal(7000000.0, Spectrum.objFreq.startFr)
             Assert.True(Spectrum.objFreq.bRaw)
             Assert.Equal(Color.Purple.ToArgb, Spectrum.paleta.grafica.ToArgb)
+            Assert.Equal(300, w.SplitContainer1.SplitterDistance)
             Assert.Equal(New Palette().ToString, Global.WinSpectrum_III.My.MySettings.Default.PaletteOriginal)
         End Using
     End Sub
