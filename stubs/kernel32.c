@@ -1,6 +1,7 @@
 /* Stand-in for the five kernel32.dll calls that melravo.miDll makes for the serial port
  * (CreateFile, SetCommTimeouts, ReadFile, WriteFile, CloseHandle), for Mono on Linux:
  * melravo.dll.config maps kernel32.dll to this library. A handle is a file descriptor. */
+#include <errno.h>
 #include <fcntl.h>
 #include <poll.h>
 #include <stdint.h>
@@ -51,12 +52,15 @@ int32_t ReadFile(intptr_t h, uint8_t *buf, int32_t n, int32_t *got, int32_t over
     long end = now_ms() + total;
     while (*got < n) {
         struct pollfd p = { (int)h, POLLIN, 0 };
-        int wait = total > 0 ? (int)(end - now_ms()) : -1;
-        if (total > 0 && wait <= 0) break;
-        int r = poll(&p, 1, wait);
+        long left = end - now_ms();
+        /* What has already come is taken even when the time is up. */
+        int r = poll(&p, 1, total > 0 ? (left > 0 ? (int)left : 0) : -1);
+        /* Mono's signals (its garbage collector's) interrupt waits: wait again. */
+        if (r < 0 && errno == EINTR) continue;
         if (r < 0) return 0;
         if (r == 0) break;
         ssize_t k = read((int)h, buf + *got, n - *got);
+        if (k < 0 && errno == EINTR) continue;
         if (k <= 0) return k == 0 ? 1 : 0;
         *got += (int32_t)k;
     }
@@ -67,6 +71,7 @@ int32_t WriteFile(intptr_t h, const uint8_t *buf, int32_t n, int32_t *written, i
     *written = 0;
     while (*written < n) {
         ssize_t k = write((int)h, buf + *written, n - *written);
+        if (k < 0 && errno == EINTR) continue;
         if (k <= 0) return 0;
         *written += (int32_t)k;
     }

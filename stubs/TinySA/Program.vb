@@ -66,7 +66,12 @@ Module Program
 
     Sub Send(fd As Integer, s As String)
         Dim b() As Byte = Encoding.GetEncoding(28591).GetBytes(s)
-        write(fd, b, New IntPtr(b.Length))
+        Dim done As Integer = 0
+        Do While done < b.Length
+            ' A signal can cut a write short, or interrupt it.
+            Dim k As Long = write(fd, b.Skip(done).ToArray, New IntPtr(b.Length - done)).ToInt64
+            If k > 0 Then done += CInt(k)
+        Loop
     End Sub
 
     ''' <summary>
