@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Installs what is missing (Debian's mono-complete, xvfb, gcc), builds everything and runs all
+# Installs what is missing (Debian's mono-complete, xvfb with xauth, gcc), builds everything and runs all
 # tests under Mono and Xvfb. Ends with a line "N passed, N failed"; fails when a test fails.
 set -eu
 cd "$(dirname "$0")"
@@ -7,6 +7,7 @@ need=""
 command -v mono >/dev/null || need="$need mono-complete"
 command -v Xvfb >/dev/null || need="$need xvfb"
 command -v gcc >/dev/null || need="$need gcc"
+command -v xauth >/dev/null || need="$need xauth"
 if [ -n "$need" ]; then
   apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
 fi
@@ -15,15 +16,11 @@ out=tests/WinSpectrumIII.Tests/bin/Release/net48
 for d in 001_WinSpectrumIII/src/bin/Release/net48 "$out"; do
   gcc -shared -fPIC -O2 -o "$d/libkernel32stub.so" stubs/kernel32.c
 done
-if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-  xvfb=$!
-  trap 'kill $xvfb' EXIT
-  export DISPLAY=:97
-  sleep 1
-fi
 cd "$out"
-MONO_IOMAP=all mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+rm -f results.xml
+runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+# Under a new X server of its own (xvfb-run -a takes a free display).
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" \
   WinSpectrumIII.Tests.dll -parallel none -noshadow -xml results.xml || true
 python3 - <<'PY'
 import sys, xml.etree.ElementTree as ET

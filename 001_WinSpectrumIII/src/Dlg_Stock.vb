@@ -35,7 +35,7 @@ Public Class Dlg_Stock
 
     Public Sub BtnStore_Click(sender As Object, e As EventArgs) Handles BtnStore.Click
         If frStock Is Nothing Then Exit Sub
-        FillList()
+        If My.Settings.Frequency Is Nothing Then My.Settings.Frequency = New StringCollection
         My.Settings.Frequency.Add(frStock.ToString)
         FillList()
         LstStock.SelectedIndex = LstStock.Items.Count - 1

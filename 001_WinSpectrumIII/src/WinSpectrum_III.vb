@@ -72,7 +72,6 @@ Public Class WinSpectrum_III
                 Me.WindowState = CType([Enum].Parse(GetType(FormWindowState), .WindowState), FormWindowState)
                 If .vMkrLen <> "" Then vMkrLen = CInt(.vMkrLen)
                 If .objFr = "" Then
-                    objFreq = New Frequency
                     objFreq.startFr = CDbl(.StartFr)
                     objFreq.stopFr = CDbl(.StopFr)
                     objFreq.nPts = CInt(.nPoints)
@@ -102,7 +101,7 @@ Public Class WinSpectrum_III
     Private Sub WinSpectrum_III_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         bClosing = True
         bExit = True
-        If thScan IsNot Nothing Then BtnScanShared(Me, e, "")
+        If thScan IsNot Nothing AndAlso thScan.IsAlive Then BtnScanShared(Me, e, "")
         Dim r As Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
         With My.Settings
             .Top = CStr(r.Top)

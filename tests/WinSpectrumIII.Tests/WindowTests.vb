@@ -168,6 +168,30 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Sub Mouse_shows_cursor_lines_and_opens_the_markers_over_a_readout()
+        Using w As Spectrum = OpenWindow()
+            Dim move As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim x As Integer = CInt(Spectrum.grf.xLeft + 100), y As Integer = CInt(Spectrum.grf.yTop + 50)
+            move.Invoke(w.PictureBox0, {New MouseEventArgs(MouseButtons.None, 0, x, y, 0)})
+            Assert.Equal(Dlg_Freq.FreqToStr(x * Spectrum.grf.xtg + Spectrum.grf.xa) & "   " & (y * Spectrum.grf.ytg2 + Spectrum.grf.ya2).ToString("0.0", Spectrum.userCI) & " dB", w.lblCoordenadas.Text)
+            Dim bmp As New Bitmap(w.PictureBox0.Width, w.PictureBox0.Height)
+            w.PictureBox0.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Assert.Equal(Spectrum.paleta.reglasCursor.ToArgb, bmp.GetPixel(x, y + 30).ToArgb)
+            w.restauraPictureBox0()
+            Assert.Equal("", w.lblCoordenadas.Text)
+
+            Dim opened As Boolean = False
+            OnDialog(Of dlg_Markers)(Sub(d)
+                                         opened = True
+                                         d.Cancel_Button.PerformClick()
+                                     End Sub)
+            Dim r As RectangleF = w.rctMkr(3)
+            move.Invoke(w.PictureBox0, {New MouseEventArgs(MouseButtons.None, 0, CInt(r.X + 5), CInt(r.Y + 5), 0)})
+            Assert.True(opened)
+        End Using
+    End Sub
+
+    <Fact>
     Sub Palette_OK_applies_and_Cancel_restores()
         Using w As Spectrum = OpenWindow()
             OnDialog(Of Dlg_Palette)(Sub(d)
