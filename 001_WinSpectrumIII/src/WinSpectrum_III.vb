@@ -72,6 +72,7 @@ Public Class WinSpectrum_III
                 Me.WindowState = CType([Enum].Parse(GetType(FormWindowState), .WindowState), FormWindowState)
                 If .vMkrLen <> "" Then vMkrLen = CInt(.vMkrLen)
                 If .objFr = "" Then
+                    objFreq = New Frequency
                     objFreq.startFr = CDbl(.StartFr)
                     objFreq.stopFr = CDbl(.StopFr)
                     objFreq.nPts = CInt(.nPoints)
