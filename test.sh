@@ -21,7 +21,7 @@ rm -f results.xml
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 # Under a new X server of its own (xvfb-run -a takes a free display).
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" \
-  WinSpectrumIII.Tests.dll -parallel none -noshadow -xml results.xml || true
+  WinSpectrumIII.Tests.dll -parallel none -noappdomain -xml results.xml || true
 python3 - <<'PY'
 import sys, xml.etree.ElementTree as ET
 a = ET.parse('results.xml').getroot().find('assembly')
