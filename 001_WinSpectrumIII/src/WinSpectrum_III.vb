@@ -132,7 +132,9 @@ Public Class WinSpectrum_III
         If frm Is Nothing OrElse grf Is Nothing OrElse objFreq Is Nothing Then Exit Sub
         With frm.PictureBox0
             grf.SetParameters(False, objFreq.startFr, objFreq.stopFr, objFreq.maxGanancia, objFreq.minGanancia, 0, 1, 1, C_Grafico.MODEO_GR.OSCILOSCOPIO)
+            Dim old As Image = .BackgroundImage
             .BackgroundImage = grf.GetBackground(.Width, .Height, True, objFreq)
+            If old IsNot Nothing AndAlso old IsNot .BackgroundImage Then old.Dispose()
             .Invalidate()
         End With
     End Sub
