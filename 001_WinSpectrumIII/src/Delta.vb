@@ -13,15 +13,15 @@ Public Class Delta
     End Sub
 
     ''' <summary>
-    ''' Writes marker2 minus marker1, in frequency and level, at pt in marker1's colour. Each delta
-    ''' of the list takes its own line below pt.
+    ''' Writes marker1 (the row's own marker) minus marker2, in frequency and level, at pt in
+    ''' marker1's colour. Each delta of the list takes its own line below pt.
     ''' </summary>
     Public Sub Draw(gr As Graphics, pt As Point)
         Dim mk1 As Marker = WinSpectrum_III.objFreq.vMarkers(marker1)
         Dim mk2 As Marker = WinSpectrum_III.objFreq.vMarkers(marker2)
         Dim s As String = String.Format("Δ{0}-{1}: {2}   {3} dB", marker1 + 1, marker2 + 1,
-                                        Dlg_Freq.FreqToStr(mk2.Freq - mk1.Freq, True, True),
-                                        Dlg_Freq.FreqToStr(mk2.mkrGain - mk1.mkrGain, False, False).Trim)
+                                        Dlg_Freq.FreqToStr(mk1.Freq - mk2.Freq, True, True),
+                                        Dlg_Freq.FreqToStr(mk1.mkrGain - mk2.mkrGain, False, False).Trim)
         Using b As New SolidBrush(WinSpectrum_III.paleta.marker(marker1 Mod WinSpectrum_III.vMkrLen))
             gr.DrawString(s, fnt, b, pt.X, pt.Y + 16 * WinSpectrum_III.objFreq.lstDelta.IndexOf(Me))
         End Using

@@ -9,6 +9,11 @@ Partial Class WinSpectrum_III
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            ' The dialogs it owns go first; Mono would finalize them at shutdown, after their owners.
+            If disposing Then
+                My.Forms.Dlg_Stock = Nothing
+                If dlgFreq IsNot Nothing Then dlgFreq.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try
@@ -120,7 +125,8 @@ Partial Class WinSpectrum_III
         '
         'MiControl1
         '
-        Me.MiControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MiControl1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
+        Me.MiControl1.Size = New System.Drawing.Size(710, 162)
         Me.MiControl1.Name = "MiControl1"
         Me.MiControl1.TabStop = False
         '

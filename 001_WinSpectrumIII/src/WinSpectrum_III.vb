@@ -137,6 +137,8 @@ Public Class WinSpectrum_III
             If old IsNot Nothing AndAlso old IsNot .BackgroundImage Then old.Dispose()
             .Invalidate()
         End With
+        ' The waterfall lies under the grid, as wide as it, as SpectrumVB's title strip implies.
+        frm.MiControl1.SetBounds(CInt(grf.xLeft), 0, CInt(grf.xRight - grf.xLeft), 0, BoundsSpecified.X Or BoundsSpecified.Width)
     End Sub
 
     ''' <summary>
@@ -158,7 +160,8 @@ Public Class WinSpectrum_III
     ''' </summary>
     Sub ShowWaterfall()
         If objFreq.ptG.Length = 0 Then Exit Sub
-        If waterfall Is Nothing Then waterfall = New SpectrumVB(MiControl1, objFreq)
+        ' SpectrumVB keeps the width it was made with.
+        If waterfall Is Nothing OrElse waterfall.MiControl1Image.Width <> MiControl1.Width Then waterfall = New SpectrumVB(MiControl1, objFreq)
         waterfall.newH = MiControl1.Height
         waterfall.AddFFTData(objFreq.ptG)
         If waterfall IsNot Nothing Then MiControl1.Image = waterfall.MiControl1Image

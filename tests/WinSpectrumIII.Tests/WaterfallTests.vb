@@ -36,6 +36,9 @@ Public Class WaterfallTests
             Assert.Contains(True, {1, 2, 3}.Select(Function(y) Shows(img, RowOf(first, img.Width), y)))
             Dim hot As Integer = RowOf(newest, img.Width).OrderBy(Function(kv) Math.Abs(kv.Key - img.Width \ 10)).First.Value
             Assert.NotEqual(RowOf(newest, img.Width).First.Value, hot)
+            ' The signal's line lies under its place on the graph's frequency axis.
+            Dim x As Integer = CInt((10000000.0 - Spectrum.grf.xa) / Spectrum.grf.xtg) - w.MiControl1.Left
+            Assert.Contains(hot, Enumerable.Range(x - 2, 5).Select(Function(c) img.GetPixel(c, 0).ToArgb))
 
             ' The waterfall view: the waterfall alone, under the title strip.
             w.BtnView.PerformClick()
@@ -46,6 +49,8 @@ Public Class WaterfallTests
             Assert.Equal(w.MiControl1.Height, img.Height)
             Assert.Equal(Color.White.ToArgb, img.GetPixel(3, 3).ToArgb)
             Assert.True(Shows(img, RowOf(newest, img.Width), CInt(Spectrum.grf.yTop) - 3))
+            ' As wide as the grid that its title strip is drawn from
+            Assert.Equal(CInt(Spectrum.grf.xRight - Spectrum.grf.xLeft), img.Width)
             w.BtnView.PerformClick()
             Assert.False(w.SplitContainer1.Panel1Collapsed)
         End Using

@@ -157,6 +157,16 @@ Public Class WindowTests
             Spectrum.BG()
             Dim bmp As Bitmap = CType(w.PictureBox0.BackgroundImage, Bitmap)
             Assert.Contains(Spectrum.paleta.marker(2).ToArgb, Enumerable.Range(2, 200).Select(Function(x) bmp.GetPixel(x, 18).ToArgb))
+            ' The readout is marker 3 (20 MHz, -100 dBm) minus marker 1 (12 MHz, -40 dBm).
+            Using drawn As New Bitmap(300, 20), expected As New Bitmap(300, 20)
+                Using g As Graphics = Graphics.FromImage(drawn)
+                    d.Draw(g, Point.Empty)
+                End Using
+                Using g As Graphics = Graphics.FromImage(expected), b As New SolidBrush(Spectrum.paleta.marker(2)), f As New Font("Arial", 10.0F)
+                    g.DrawString("Δ3-1: 8.0000 MHz   -60.00 dB", f, b, 0, 0)
+                End Using
+                Assert.True(Enumerable.Range(0, 300 * 20).All(Function(i) drawn.GetPixel(i Mod 300, i \ 300) = expected.GetPixel(i Mod 300, i \ 300)))
+            End Using
 
             ' Reopened, the dialog shows the delta and keeps it.
             Using dlg As dlg_Markers = OpenMarkers()
