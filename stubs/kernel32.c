@@ -61,7 +61,7 @@ int32_t ReadFile(intptr_t h, uint8_t *buf, int32_t n, int32_t *got, int32_t over
         if (r == 0) break;
         ssize_t k = read((int)h, buf + *got, n - *got);
         if (k < 0 && errno == EINTR) continue;
-        if (k <= 0) return k == 0 ? 1 : 0;
+        if (k <= 0) return 0; /* 0: the device hung up, a failure as for a port that is gone */
         *got += (int32_t)k;
     }
     return 1;

@@ -25,7 +25,8 @@ Public Class Frequency
     Public LNA As Boolean = False
     Public bSpur As Boolean = False
     Public bRaw As Boolean = False
-    Public bSamplesCustom As Boolean = False
+    ' Dlg_Freq's hidden "Custom #of Samples" box is checked, so points follow its Points box.
+    Public bSamplesCustom As Boolean = True
     Public Normalization As String = "none"
     Public correction As Double = 0
     Public Offset As Double = 0

@@ -329,23 +329,31 @@ Public Class WinSpectrum_III
                 Exit Sub
             End If
             Dim ver As String = Command(rs, "version")
-            tiny = If(ver IsNot Nothing AndAlso ver.Contains("tinySA4"), TinySA.ultra, TinySA.basic)
+            If ver IsNot Nothing Then tiny = If(ver.Contains("tinySA4"), TinySA.ultra, TinySA.basic)
             lstAverage.Clear()
+            ' The device settings last sent on this connection
+            Dim vSent(5) As String
             Do While bScan
                 Dim fr As Frequency = objFreq
+                ' A setting goes out when it differs from the one last sent; all of them when the dialog asks.
                 If bSendRBWVRWAttenuate Then
                     bSendRBWVRWAttenuate = False
-                    For Each cmd As String In {"rbw " & fr.RBW, "vbw " & fr.VBW.Split(" "c)(0), "attenuate " & fr.Attenuate,
-                                               "spur " & If(fr.bSpur, "on", "off"), "lna " & If(fr.LNA, "on", "off"), "repeat " & Math.Max(1, fr.Repeat)}
-                        Command(rs, cmd)
-                    Next
+                    vSent = New String(5) {}
                 End If
+                Dim vCmd() As String = {"rbw " & fr.RBW, "vbw " & fr.VBW.Split(" "c)(0), "attenuate " & fr.Attenuate,
+                                        "spur " & If(fr.bSpur, "on", "off"), "lna " & If(fr.LNA, "on", "off"), "repeat " & Math.Max(1, fr.Repeat)}
+                For i As Integer = 0 To vCmd.Length - 1
+                    If vCmd(i) <> vSent(i) Then
+                        Command(rs, vCmd(i))
+                        vSent(i) = vCmd(i)
+                    End If
+                Next
                 Dim n As Integer = If(fr.bSamplesCustom, fr.nPts, If(tiny = TinySA.basic, 290, 450))
                 If tiny = TinySA.basic Then n = Math.Min(n, 290)
                 Dim t0 As Stopwatch = Stopwatch.StartNew
                 Dim pts() As PointF = If(fr.bRaw, ScanRaw(rs, fr, n), ScanText(rs, fr, n))
                 If pts Is Nothing OrElse pts.Length = 0 Then
-                    UpdateMeSafe(Msg.GetMessage(97))
+                    If bScan Then UpdateMeSafe(Msg.GetMessage(97))
                     Exit Do
                 End If
                 SetTrace(pts, fr.Average)
@@ -361,9 +369,9 @@ Public Class WinSpectrum_III
     End Sub
 
     ''' <summary>
-    ''' Sends a command and returns what the device answered before its prompt, Nothing when it
-    ''' stops answering. What is left of an earlier answer, before the echo of this command, is
-    ''' passed over.
+    ''' Sends a command and returns what the device answered before its prompt, Nothing when the
+    ''' port fails or the sweep is stopped. What is left of an earlier answer, before the echo of
+    ''' this command, is passed over.
     ''' </summary>
     Function Command(rs As RS232, cmd As String) As String
         rs.Write(System.Text.Encoding.ASCII.GetBytes(cmd & vbCr))
@@ -371,7 +379,12 @@ Public Class WinSpectrum_III
         Dim b(0) As Byte
         Dim iEcho As Integer = -1
         Do
-            If rs.Read(b) = 0 Then Return Nothing
+            If rs.Read(b) = 0 Then
+                ' Silence is the device still at work (a sweep can take seconds): it is waited for
+                ' while the sweep runs. A failed read closed the port.
+                If Not RS232.xj.IsOpen OrElse Not bScan Then Return Nothing
+                Continue Do
+            End If
             sb.Append(ChrW(b(0)))
             If iEcho < 0 AndAlso b(0) = 10 Then iEcho = sb.ToString.LastIndexOf(cmd & vbCrLf)
         Loop Until iEcho >= 0 AndAlso sb.Length >= 4 AndAlso sb.ToString(sb.Length - 4, 4) = "ch> "

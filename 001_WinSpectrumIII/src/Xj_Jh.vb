@@ -40,7 +40,11 @@ Namespace Global.xjjo
             Dim rd As Integer = 0
             Dim pin As GCHandle = GCHandle.Alloc(inBuf.dato, GCHandleType.Pinned)
             Try
-                If miDll.ReadFile(handle, pin.AddrOfPinnedObject, n, rd, 0) = 0 Then Return 0
+                ' A failed read (the device is gone) closes the port; a read that timed out leaves it open.
+                If miDll.ReadFile(handle, pin.AddrOfPinnedObject, n, rd, 0) = 0 Then
+                    close()
+                    Return 0
+                End If
             Finally
                 pin.Free()
             End Try

@@ -15,6 +15,8 @@ Module Helpers
             Global.WinSpectrum_III.My.MySettings.Default.Frequency = Nothing
         End If
         Spectrum.userCI = Globalization.CultureInfo.GetCultureInfo("en-US")
+        ' The kind as a new start has it, whatever an earlier test's device was
+        Spectrum.tiny = Spectrum.TinySA.ultra
         Dim w As New Spectrum
         w.Show()
         Application.DoEvents()

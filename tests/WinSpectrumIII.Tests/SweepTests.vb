@@ -9,7 +9,6 @@ Public Class SweepTests
         Spectrum.objFreq.startFr = start
         Spectrum.objFreq.stopFr = [stop]
         Spectrum.objFreq.nPts = n
-        Spectrum.objFreq.bSamplesCustom = True
         Return w
     End Function
 
@@ -53,15 +52,45 @@ Public Class SweepTests
         End Using
     End Sub
 
+    Shared Function Floor(w As Spectrum) As Single
+        Return Sweep(w).Select(Function(q) q.Y).OrderBy(Function(y) y).ElementAt(50)
+    End Function
+
     <Fact>
-    Sub Device_settings_from_the_dialog_change_the_next_sweep()
+    Sub Device_settings_from_the_dialog_reach_the_device_on_Apply_and_Cancel()
         Using tiny As New StandIn("ultra"), w As Spectrum = OpenRange(5000000.0, 30000000.0, 101)
-            Dim before As Single = Sweep(w).Select(Function(q) q.Y).OrderBy(Function(y) y).ElementAt(50)
+            Dim before As Single = Floor(w)
             Dim dlg As Dlg_Freq = OpenFreq(w)
             dlg.CB_Attenuate.SelectedItem = "30"
             dlg.BtnApply.PerformClick()
-            Dim after As Single = Sweep(w, 2).Select(Function(q) q.Y).OrderBy(Function(y) y).ElementAt(50)
-            Assert.InRange(after - before, 25, 35)
+            Assert.InRange(Floor(w) - before, 25, 35)
+            ' The LNA lowers the floor by 12 dB; Cancel puts back the settings the dialog opened with.
+            dlg.ChkLNA.Checked = True
+            dlg.BtnApply.PerformClick()
+            Assert.InRange(Floor(w) - before, 15, 21)
+            dlg.Cancel_Button.PerformClick()
+            Assert.InRange(Floor(w) - before, -3, 3)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Sweep_slower_than_a_second_goes_on()
+        Using tiny As New StandIn("ultra"), w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            dlg.NumRepeat.Value = 5
+            dlg.BtnApply.PerformClick()
+            Assert.Equal(450, Sweep(w, 2).Length)
+            Assert.InRange(Double.Parse(w.LblSeconds.Text.Split(" "c)(0), Spectrum.us), 1.0, 2.0)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Points_box_sets_the_points_of_a_sweep()
+        Using tiny As New StandIn("ultra"), w As Spectrum = OpenWindow()
+            Dim dlg As Dlg_Freq = OpenFreq(w)
+            dlg.NumUpDwnPoints.Value = 100
+            dlg.BtnApply.PerformClick()
+            Assert.Equal(100, Sweep(w).Length)
         End Using
     End Sub
 
@@ -72,6 +101,13 @@ Public Class SweepTests
             Assert.Equal(Msg.GetMessage(97), w.LblSeconds.Text)
             Assert.True(WaitFor(Function() w.BtnScan.Text = Msg.GetMessage(95)))
             Assert.Empty(Spectrum.objFreq.ptG)
+            ' A device that goes away during the sweep
+            Using tiny As New StandIn("ultra")
+                w.BtnScan.PerformClick()
+                Assert.True(WaitFor(Function() Spectrum.objFreq.ptG.Length > 0))
+            End Using
+            Assert.True(WaitFor(Function() w.LblSeconds.Text = Msg.GetMessage(97), 3))
+            Assert.True(WaitFor(Function() w.BtnScan.Text = Msg.GetMessage(95)))
         End Using
     End Sub
 
