@@ -110,6 +110,7 @@ Public Class C_Grafico
           DrawAll_Tipo_1_Markers(gr, C_Grafico.tipo1.todo, New Frequency() {fr})
         End If
 
+        If grOld IsNot Nothing Then grOld.Dispose()
         grOld = gr
 
         CONST_H = h
@@ -564,11 +565,12 @@ Public Class C_Grafico
 
 
         ' FormatLabel sets bFlagX when two neighbouring labels would read the same. The first pass
-        ' then clears the surface to white and everything is drawn again, so all labels use three
+        ' then clears the surface to its background (the graph's colour, or white for the
+        ' waterfall's title strip) and everything is drawn again, so all labels use three
         ' decimals. The clear also erases anything already on gr, including marker texts drawn
         ' before this call.
         If Not bFlagX Then Exit Sub
-        If main = 1 Then gr.Clear(Color.White)
+        If main = 1 Then gr.Clear(If(bSoloLosTítulos, Color.White, WinSpectrum_III.paleta.graphBKGND))
         main += 1
       Loop While (main <= 2)
     Catch ex As Exception
@@ -668,6 +670,8 @@ Public Class C_Grafico
         For i As Integer = 0 To WinSpectrum_III.vMkrLen - 1
 
           max = Double.MinValue
+          ' A fixed marker that no point reaches keeps no place from the marker before it.
+          x = Double.NaN
           With vfr(nFr).vMarkers(i)
             Dim pts() As PointF = vfr(nFr).ptG
             bMkr_Excontrado_in_span = True
@@ -689,9 +693,9 @@ Public Class C_Grafico
                     Dim xLeft, xRight As Single
                     xLeft = CSng(.InitialFr * (1 - .Tolerance / 100))
                     xRight = CSng(.InitialFr * (1 + .Tolerance / 100))
-                    ' The scan assumes ptG is sorted by ascending X. Points left of the window are
-                    ' skipped. In each trace the first point past the right edge is still
-                    ' compared; after that, any point past the edge ends the scan.
+                    ' The scan assumes ptG is sorted by ascending X. Points outside the window are
+                    ' skipped; in each trace the first point past the right edge is skipped and,
+                    ' after that, any point past the edge ends the scan.
                     If pts(j).X < xLeft Then
                       Continue For
                     ElseIf pts(j).X > xRight Then
@@ -699,6 +703,7 @@ Public Class C_Grafico
 
                       If btwWnds_Of_Peak Then
                         btwWnds_Of_Peak = False
+                        Continue For
                       Else
                         Exit For
                       End If
@@ -755,8 +760,6 @@ Public Class C_Grafico
                           tst = tst - WinSpectrum_III.objFreq.minimum
                         Case Frequency.Unidades.dBuV
                           tst = tst - WinSpectrum_III.objFreq.minimum
-                        Case Frequency.Unidades.W
-                          tst = tst * 1000000000000000
                       End Select
 
                       peakGain = tst
@@ -776,8 +779,8 @@ Public Class C_Grafico
               Next
 
               ' Fixed-frequency markers are drawn only when their pixel falls inside the grid;
-              ' peak markers are always drawn.
-              If (.Tipo <> MarkerType.peak AndAlso (x >= xLeft AndAlso x <= xRight)) OrElse (.Tipo = MarkerType.peak) Then
+              ' peak markers whenever a point was found for them.
+              If (.Tipo <> MarkerType.peak AndAlso (x >= xLeft AndAlso x <= xRight)) OrElse (.Tipo = MarkerType.peak AndAlso max > Double.MinValue) Then
                 If .Tipo = MarkerType.peak Then
                   x = (.Freq - xa) / xtg
                 End If
@@ -800,7 +803,7 @@ Public Class C_Grafico
                   Dim b2 As New SolidBrush(WinSpectrum_III.paleta.marker(i Mod WinSpectrum_III.vMkrLen))
                   ' Marker numbers run across traces: trace nFr, marker i shows nFr * vMkrLen + i
                   ' + 1. With six markers, the third marker of the second trace shows 9.
-                  gr.DrawString(((nFr * WinSpectrum_III.vMkrLen) + i + 1).ToString, fnt, b2, New Point(CSng(x) - 5, CSng(y) - 27))
+                  gr.DrawString(((nFr * WinSpectrum_III.vMkrLen) + i + 1).ToString, fnt, b2, New PointF(CSng(x) - 5, CSng(y) - 27))
 
                   ' mkrGain and iPto are stored only when the tips are drawn, so a
                   ' textosMarkers-only pass shows the values from the last full pass.
@@ -918,8 +921,8 @@ Public Class C_Grafico
           wd.rctMkr(1) = New RectangleF(New PointF(xLeft + x_ - 15, yBottom + yBottomAdd + 25), sz)
           wd.rctMkr(2) = New RectangleF(New PointF(xLeft + x_ + 225, yBottom + yBottomAdd + 5), sz)
           wd.rctMkr(3) = New RectangleF(New PointF(xLeft + x_ + 225, yBottom + yBottomAdd + 25), sz)
-          wd.rctMkr(4) = New RectangleF(New PointF(xLeft + x_ + 225 + 140, yBottom + yBottomAdd + 5), sz)
-          wd.rctMkr(5) = New RectangleF(New PointF(xLeft + x_ + 225 + 140, yBottom + yBottomAdd + 25), sz)
+          wd.rctMkr(4) = New RectangleF(New PointF(xLeft + x_ + 225 + 295, yBottom + yBottomAdd + 5), sz)
+          wd.rctMkr(5) = New RectangleF(New PointF(xLeft + x_ + 225 + 295, yBottom + yBottomAdd + 25), sz)
 
         End If
       Next nFr

@@ -974,15 +974,17 @@ Public Class Dlg_Freq
         WinSpectrum_III.objFreq.LNA = ChkLNA.Checked
     End Sub
     Private Sub tbUp_TextChanged_1(sender As Object, e As EventArgs) Handles tbUp.LostFocus, tbBottom.LostFocus
-        Dim s As String
+        Dim s As String, up As Double, bottom As Double
         s = tbUp.Text
-        Integer.TryParse(s, WinSpectrum_III.objFreq.maxGanancia)
+        If Not Double.TryParse(s, numStyle, WinSpectrum_III.userCI, up) Then Exit Sub
         s = tbBottom.Text
-        Integer.TryParse(s, WinSpectrum_III.objFreq.minGanancia)
+        If Not Double.TryParse(s, numStyle, WinSpectrum_III.userCI, bottom) OrElse bottom >= up Then Exit Sub
+        WinSpectrum_III.objFreq.maxGanancia = up
+        WinSpectrum_III.objFreq.minGanancia = bottom
     End Sub
 
     Private Sub ChkSpur_CheckedChanged(sender As Object, e As EventArgs) Handles ChkSpur.CheckedChanged
-        WinSpectrum_III.objFreq.VBW = CB_VBW.SelectedItem.ToString
+        WinSpectrum_III.objFreq.bSpur = ChkSpur.Checked
         WinSpectrum_III.bSendRBWVRWAttenuate = True
     End Sub
 

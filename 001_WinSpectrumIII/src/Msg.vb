@@ -27,7 +27,8 @@ Public Class Msg
 
     ' Constructor estático para cargar los mensajes desde el archivo XML
     Shared Sub New()
-        Dim filePath As String = Path.Combine(path1, "messages.xml")
+        ' The file ships beside the program, wherever it is started from.
+        Dim filePath As String = Path.Combine(Path.GetDirectoryName(GetType(Msg).Assembly.Location), "messages.xml")
 
         If File.Exists(filePath) Then
             Dim xmlDoc As New XmlDocument()
@@ -56,12 +57,13 @@ Public Class Msg
 
     ' Método para obtener un mensaje
     Public Shared Function GetMessage(ByVal num As Integer) As String
-        Static sels As String = messages(Lang)(55)
-        Static seg As String = messages(Lang)(56)
+        Dim sels As String = Nothing, seg As String = Nothing
         Dim numStr As String = num.ToString()
 
         If messages.ContainsKey(Lang) AndAlso messages(Lang).ContainsKey(numStr) Then
-            Dim extra As String = IIf(sels.IndexOf("|" & num.ToString & "|") > -1, seg, "")
+            messages(Lang).TryGetValue("55", sels)
+            messages(Lang).TryGetValue("56", seg)
+            Dim extra As String = IIf(sels IsNot Nothing AndAlso sels.IndexOf("|" & num.ToString & "|") > -1, seg, "")
             Return messages(Lang)(numStr) & extra
         Else
             Return $"Message {num} not found for language {Lang}."

@@ -91,8 +91,12 @@ Imports System.Windows.Forms
                 ' Pinned so the buffer cannot move during the read.
                 Dim handle As GCHandle = GCHandle.Alloc(b, GCHandleType.Pinned)
                 Dim ptr As IntPtr = handle.AddrOfPinnedObject()
-                Dim rd = xj.Read(b, b.Length)
-                handle.Free()
+                Dim rd As Integer
+                Try
+                    rd = xj.Read(b, b.Length)
+                Finally
+                    handle.Free()
+                End Try
                 If rd = 0 Then
                 Else
                     ' Returns 1 when xj.Read returned non-zero, and 0 on error or exception

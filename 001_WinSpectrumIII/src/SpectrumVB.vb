@@ -91,7 +91,7 @@ Public Class SpectrumVB
                     If p.X = 0.0F Then
                         If lastPt IsNot Nothing Then
                             Dim range As Double = objFreq.stopFr - objFreq.startFr
-                            Dim hzPerPixel As Double = (CDbl(objFreq.startFr) + (1 / MiControl1Image.Width))
+                            Dim hzPerPixel As Double = range / MiControl1Image.Width
                             p.X = lastPt.x + hzPerPixel
                             p.Y = lastPt.y
                         Else
@@ -157,11 +157,12 @@ Public Class SpectrumVB
                 ' ready for the next call.
                 Using g2 As Graphics = Graphics.FromImage(oldPicture)
                     g2.DrawImage(bmp, New Point(0, 0))
-                    g2.DrawImage(MiControl1Image, New Rectangle(0, 1, MiControl1Image.Width, oldPicture.Height - 1), New Rectangle(0, moving, MiControl1Image.Width, oldPicture.Height - 1), GraphicsUnit.Pixel)
+                    g2.DrawImage(MiControl1Image, New Rectangle(0, 1, MiControl1Image.Width, oldPicture.Height - 1), New Rectangle(0, moving + 1, MiControl1Image.Width, oldPicture.Height - 1), GraphicsUnit.Pixel)
                 End Using
             End If
             g.DrawImage(bmp, New Point(0, moving)) ''SIEMPRE
         End Using
+        bmp.Dispose()
         If oldPicture Is Nothing OrElse bSizeChanged Then
             If oldPicture IsNot Nothing Then oldPicture.Dispose()
             oldPicture = MiControl1Image.Clone(New Rectangle(0, moving, MiControl1Image.Width, newH - moving), MiControl1Image.PixelFormat)

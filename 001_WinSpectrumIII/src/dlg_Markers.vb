@@ -35,9 +35,8 @@ Public Class dlg_Markers
 
     Private Sub OK_Button_Click(sender As System.Object, e As System.EventArgs) Handles OK_Button.Click
         Try
-            ' The result of SetFromFields is ignored, so the dialog closes with OK even when a
-            ' frequency fails to parse.
-            BtnApply_Click(Nothing, Nothing)
+            ' A frequency that fails to parse is marked red and keeps the dialog open.
+            If Not SetFromFields() Then Exit Sub
         Catch ex As Exception
 
         End Try

@@ -15,12 +15,12 @@ Public Class test
 
         Dim sindex As Integer = 16
 
-        Do While sBytes(sindex) <> Asc("x")
+        Do While sindex < sBytes.Length AndAlso sBytes(sindex) <> Asc("x")
             sindex += 1
         Loop
 
         ' Each reading is 'x' plus two bytes; '}' ends them.
-        Do While sBytes(sindex) <> Asc("}")
+        Do While sindex + 2 < sBytes.Length AndAlso sBytes(sindex) <> Asc("}")
 
             If sBytes(sindex) <> Asc("x") Then Stop
             sindex += 1

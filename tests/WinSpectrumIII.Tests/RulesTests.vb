@@ -24,6 +24,18 @@ Public Class RulesTests
     End Sub
 
     <Fact>
+    Sub Messages_load_when_the_program_starts_from_another_folder()
+        Dim here As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = IO.Path.GetTempPath
+            GetType(Msg).TypeInitializer.Invoke(Nothing, Nothing)
+            Assert.DoesNotContain("not found", Msg.GetMessage(95))
+        Finally
+            Environment.CurrentDirectory = here
+        End Try
+    End Sub
+
+    <Fact>
     Sub FreqToStr_steps_through_the_units()
         Spectrum.userCI = Globalization.CultureInfo.GetCultureInfo("en-US")
         Assert.Equal("  2.45 GHz", Dlg_Freq.FreqToStr(2450000000.0))

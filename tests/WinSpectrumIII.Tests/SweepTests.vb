@@ -61,6 +61,10 @@ Public Class SweepTests
         Using tiny As New StandIn("ultra"), w As Spectrum = OpenRange(5000000.0, 30000000.0, 101)
             Dim before As Single = Floor(w)
             Dim dlg As Dlg_Freq = OpenFreq(w)
+            ' Spur on takes away the spur that the device shows at 24 MHz.
+            dlg.ChkSpur.Checked = True
+            dlg.BtnApply.PerformClick()
+            Assert.InRange(LevelAt(Sweep(w), 24000000.0) - before, -10, 10)
             dlg.CB_Attenuate.SelectedItem = "30"
             dlg.BtnApply.PerformClick()
             Assert.InRange(Floor(w) - before, 25, 35)

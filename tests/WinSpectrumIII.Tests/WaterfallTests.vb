@@ -55,4 +55,28 @@ Public Class WaterfallTests
             Assert.False(w.SplitContainer1.Panel1Collapsed)
         End Using
     End Sub
+
+    <Fact>
+    Sub Each_trace_is_one_row_and_missing_points_take_the_level_before_them()
+        Using w As Spectrum = OpenWindow()
+            Spectrum.objFreq.startFr = 5000000.0
+            Spectrum.objFreq.stopFr = 30000000.0
+            Dim t()() As PointF = {10000000.0, 15000000.0, 17500000.0}.Select(Function(f) Trace(5000000.0, 30000000.0, 101, f, -30)).ToArray
+            ' Points 51 to 54 of the last trace, after its peak at point 50, are missing.
+            For i As Integer = 51 To 54
+                t(2)(i) = New PointF(0, -100)
+            Next
+            For Each p() As PointF In t
+                Spectrum.objFreq.ptG = p
+                w.ShowWaterfall()
+            Next
+            Dim img As Bitmap = Spectrum.waterfall.MiControl1Image
+            Assert.True(Shows(img, RowOf(t(1), img.Width), 1))
+            Assert.True(Shows(img, RowOf(t(0), img.Width), 2))
+            Assert.False(Shows(img, RowOf(t(0), img.Width), 3))
+            Dim peak As Integer = img.GetPixel(CInt(img.Width * 0.5), 0).ToArgb
+            Assert.NotEqual(img.GetPixel(0, 0).ToArgb, peak)
+            Assert.Equal(peak, img.GetPixel(CInt(img.Width * 0.5) + 3, 0).ToArgb)
+        End Using
+    End Sub
 End Class

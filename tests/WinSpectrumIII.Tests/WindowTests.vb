@@ -11,7 +11,19 @@ Public Class WindowTests
             ' A horizontal grid line runs along the top of the grid.
             Assert.NotEqual(Spectrum.paleta.graphBKGND.ToArgb, bmp.GetPixel(CInt(Spectrum.grf.xLeft) + 20, CInt(Spectrum.grf.yTop)).ToArgb)
             Assert.Equal(Spectrum.objFreq.startFr, Spectrum.grf.xi)
-            Assert.True(w.rctMkr(5).Width > 0)
+            ' Each readout lies in its hover area.
+            For i As Integer = 0 To 5
+                Dim clr As Integer = Spectrum.paleta.marker(i).ToArgb, y As Integer = CInt(w.rctMkr(i).Y) + 3
+                Dim xs() As Integer = Enumerable.Range(0, bmp.Width).Where(Function(x) Enumerable.Range(y, 14).Any(Function(r) bmp.GetPixel(x, r).ToArgb = clr)).ToArray
+                Assert.True(w.rctMkr(i).Contains((xs.First + xs.Last) \ 2, y + 7))
+            Next
+            ' Labels that read alike at two decimals are drawn again on the graph's own colour.
+            Spectrum.paleta.graphBKGND = Color.LightYellow
+            Spectrum.objFreq.startFr = 433915000.0
+            Spectrum.objFreq.stopFr = 433925000.0
+            Spectrum.BG()
+            bmp = CType(w.PictureBox0.BackgroundImage, Bitmap)
+            Assert.Equal(Color.LightYellow.ToArgb, bmp.GetPixel(CInt(Spectrum.grf.xLeft) + 5, CInt(Spectrum.grf.yTop) + 5).ToArgb)
         End Using
     End Sub
 
@@ -62,10 +74,11 @@ Public Class WindowTests
             dlg.BtnShiftMinus.PerformClick()
             Assert.Equal(start, Spectrum.objFreq.startFr)
 
-            dlg.tbUp.Text = "-10"
+            dlg.tbUp.Text = "-10.5"
             dlg.tbBottom.Text = "-90"
             LoseFocus(dlg.tbUp)
-            Assert.Equal(-10.0, Spectrum.grf.yi)
+            Assert.Equal(-10.5, Spectrum.objFreq.maxGanancia)
+            Assert.Equal(-10.5, Spectrum.grf.yi)
             Assert.Equal(-90.0, Spectrum.grf.yf)
 
             dlg.CBoxNormalization.SelectedItem = "dB"
@@ -93,12 +106,13 @@ Public Class WindowTests
             Assert.Equal(Msg.GetMessage(24), dlg.LblMsg.Text)
             Assert.Equal(start, Spectrum.objFreq.startFr)
 
-            Dim up As Double = Spectrum.objFreq.maxGanancia
+            Dim up As Double = Spectrum.objFreq.maxGanancia, bottom As Double = Spectrum.objFreq.minGanancia
             dlg.tbUp.Text = "-100"
             dlg.tbBottom.Text = "-20"
             LoseFocus(dlg.tbBottom)
             Assert.Equal(Msg.GetMessage(50), dlg.LblMsg.Text)
             Assert.Equal(up, Spectrum.grf.yi)
+            Assert.Equal(bottom, Spectrum.objFreq.minGanancia)
         End Using
     End Sub
 
@@ -120,9 +134,14 @@ Public Class WindowTests
             Using dlg As dlg_Markers = OpenMarkers()
                 dlg.CBoxOnOff.SelectedItem = "Peak"
                 dlg.rbMHz.Checked = True
+                ' A frequency that doesn't parse keeps the dialog open.
+                dlg.TbFreq.Text = "abc"
+                dlg.OK_Button.PerformClick()
+                Assert.True(dlg.Visible)
                 dlg.TbFreq.Text = "11.5"
                 dlg.NumTolerance.Value = 10
                 dlg.OK_Button.PerformClick()
+                Assert.False(dlg.Visible)
             End Using
             Dim mk As Marker = Spectrum.objFreq.vMarkers(0)
             Assert.Equal(MarkerType.peak, mk.Tipo)
@@ -135,6 +154,28 @@ Public Class WindowTests
             Dim r As RectangleF = w.rctMkr(0)
             Assert.Contains(Spectrum.paleta.marker(0).ToArgb, Enumerable.Range(CInt(r.Left), CInt(r.Width)).SelectMany(
                             Function(x) Enumerable.Range(CInt(r.Top), 16).Select(Function(y) bmp.GetPixel(x, y).ToArgb)))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Markers_take_only_points_they_reach_and_scale_levels_alike()
+        Using w As Spectrum = OpenWindow()
+            Spectrum.objFreq.ptG = Trace(5000000.0, 30000000.0, 251, 12000000.0, -40)
+            Dim mk() As Marker = Spectrum.objFreq.vMarkers
+            mk(1) = New Marker With {.Tipo = MarkerType.frequency, .Freq = 12000000.0}
+            ' Beyond the trace: neither is drawn nor takes a level.
+            mk(2) = New Marker With {.Tipo = MarkerType.frequency, .Freq = 40000000.0}
+            mk(3) = New Marker With {.Tipo = MarkerType.peak, .InitialFr = 40000000.0, .Tolerance = 5}
+            mk(4) = New Marker With {.Tipo = MarkerType.peak, .InitialFr = 12000000.0, .Tolerance = 5}
+            Spectrum.BG()
+            Assert.Equal(-40.0, mk(1).mkrGain)
+            Assert.Equal(0.0, mk(2).mkrGain)
+            Assert.Equal(0.0, mk(3).mkrGain)
+            ' In W, a fixed marker reads the level as a peak marker does.
+            Spectrum.objFreq.Unit = Frequency.Unidades.W
+            Spectrum.BG()
+            Assert.Equal(-40000000000.0, mk(4).mkrGain)
+            Assert.Equal(mk(4).mkrGain, mk(1).mkrGain)
         End Using
     End Sub
 
