@@ -143,7 +143,6 @@ Public Class C_Grafico
 
   End Function
 
-#Region "Intento 1ª versión (no liada)"
   Public Function Inicio() As Boolean
     Try
 
@@ -253,9 +252,7 @@ Public Class C_Grafico
     End Try
 
   End Function
-#End Region
 
-#Region "x"
   Private Function DrawAll(ByRef gr As Graphics) As Boolean
     Dim Loop1 As Integer
 
@@ -421,7 +418,6 @@ Public Class C_Grafico
     End Try
 
   End Function
-#End Region
 
   Public Sub DrawGridLines(ByRef gr As Graphics, Optional ByVal bSoloLosTítulos As Boolean = False)
 

@@ -708,7 +708,6 @@ Public Class Dlg_Freq
 
             tinySA()
 
-            '201104 Use Safe
             If WinSpectrum_III.bExit = False Then
                 WinSpectrum_III.BtnScanShared(mi, e, "")
                 WinSpectrum_III.BtnScanShared(mi, e, "")
