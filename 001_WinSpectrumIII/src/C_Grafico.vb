@@ -73,8 +73,8 @@ Public Class C_Grafico
 
     ' Static locals keep the last size per instance, and a size change forces the full repaint
     ' path.
-    Static CONST_W As Integer = 0
-    Static CONST_H As Integer = 0
+    Static lastW As Integer = 0
+    Static lastH As Integer = 0
 
     Try
 
@@ -88,7 +88,7 @@ Public Class C_Grafico
       Me.w = w
       ' Graphics object on which to draw
       Dim gr As Graphics = Nothing
-      If repintarTodo OrElse (CONST_H <> h) OrElse (CONST_W <> w) Then
+      If repintarTodo OrElse (lastH <> h) OrElse (lastW <> w) Then
         ' CInt rounds the axis factors to whole numbers, with halves going to even, so a factor of
         ' 0.5 or less gives a zero-width or zero-height bitmap. The constructor then throws, the
         ' error is logged and Nothing is returned.
@@ -113,8 +113,8 @@ Public Class C_Grafico
         If grOld IsNot Nothing Then grOld.Dispose()
         grOld = gr
 
-        CONST_H = h
-        CONST_W = w
+        lastH = h
+        lastW = w
       Else
 
         ' This path draws with grOld, the Graphics of the last full repaint, and returns whatever
@@ -675,26 +675,25 @@ Public Class C_Grafico
             If .Tipo <> MarkerType.off Then
 
               For j As Integer = 0 To pts.Length - 1
-                Dim incrPunt_Del_Sender As Integer
+                Dim levelScale As Integer
 
                 ' For unit W the levels are scaled by 1e9 before the comparison and before
                 ' everything shown from them.
-                incrPunt_Del_Sender = CInt(If(vfr(nFr).Unit = Frequency.Unidades.W, 1000000000, 1))
+                levelScale = CInt(If(vfr(nFr).Unit = Frequency.Unidades.W, 1000000000, 1))
 
                 If .Tipo = MarkerType.peak Then
                   If bPeaksEncontrados Then
-                    ' These locals hide the xLeft and xRight fields only inside this block, and
-                    ' they hold frequencies, not pixels. Example: InitialFr 100e6 with Tolerance 5
-                    ' gives a window from 95e6 to 105e6.
-                    Dim xLeft, xRight As Single
-                    xLeft = CSng(.InitialFr * (1 - .Tolerance / 100))
-                    xRight = CSng(.InitialFr * (1 + .Tolerance / 100))
+                    ' The peak's window in Hz. Example: InitialFr 100e6 with Tolerance 5 gives a
+                    ' window from 95e6 to 105e6.
+                    Dim frLeft, frRight As Single
+                    frLeft = CSng(.InitialFr * (1 - .Tolerance / 100))
+                    frRight = CSng(.InitialFr * (1 + .Tolerance / 100))
                     ' The scan assumes ptG is sorted by ascending X. Points outside the window are
                     ' skipped; in each trace the first point past the right edge is skipped and,
                     ' after that, any point past the edge ends the scan.
-                    If pts(j).X < xLeft Then
+                    If pts(j).X < frLeft Then
                       Continue For
-                    ElseIf pts(j).X > xRight Then
+                    ElseIf pts(j).X > frRight Then
 
 
                       If btwWnds_Of_Peak Then
@@ -709,12 +708,12 @@ Public Class C_Grafico
 
 
                   ' Buscar el diagrama. Es el máximo del diagrama de radiación.
-                  If pts(j).Y * incrPunt_Del_Sender > max Then
-                    max = pts(j).Y * incrPunt_Del_Sender
+                  If pts(j).Y * levelScale > max Then
+                    max = pts(j).Y * levelScale
                     iMax = j
                     .Freq = pts(j).X
 
-                    peakGain = pts(j).Y * incrPunt_Del_Sender
+                    peakGain = pts(j).Y * levelScale
                     ' Conversiones de xdBm, sea lo que sea...
                     Dim tst = peakGain
                     ' "maximum" maps the level to a fraction between minimum and maximum. If the
@@ -737,7 +736,7 @@ Public Class C_Grafico
                     If j - xLeft < pts.Length Then
 
 
-                      peakGain = pts(j).Y * incrPunt_Del_Sender
+                      peakGain = pts(j).Y * levelScale
 
                       Dim tst = peakGain
                       Select Case vfr(nFr).Normalization.ToLower
@@ -952,21 +951,21 @@ Public Class C_Grafico
     For nFr As Integer = 0 To fr.Length - 1
       ' Buscar punto medio y luego máximo
 
-      Dim maxLocal As Single = fr(nFr) * (1 - tolerance(nFr) / 100)
-      Dim minLocal As Single = fr(nFr) * (1 + tolerance(nFr) / 100)
+      Dim frLow As Single = fr(nFr) * (1 - tolerance(nFr) / 100)
+      Dim frHigh As Single = fr(nFr) * (1 + tolerance(nFr) / 100)
       ' A NaN in X marks that no point was found. A frequency with no points in its window adds
       ' nothing, so the result can be shorter than fr and its entries need not line up with fr by
       ' index. Ties keep the first point.
-      Dim rct As New PointF(Single.NaN, Single.MinValue)
+      Dim peak As New PointF(Single.NaN, Single.MinValue)
 
       For Each pt1 As PointF In points
-        If pt1.X >= maxLocal AndAlso pt1.X <= minLocal AndAlso pt1.Y > rct.Y Then
-          rct = pt1
+        If pt1.X >= frLow AndAlso pt1.X <= frHigh AndAlso pt1.Y > peak.Y Then
+          peak = pt1
         End If
       Next
 
-      If Not Single.IsNaN(rct.X) Then
-        lstPuntas.Add(rct)
+      If Not Single.IsNaN(peak.X) Then
+        lstPuntas.Add(peak)
       End If
     Next
     Return lstPuntas
