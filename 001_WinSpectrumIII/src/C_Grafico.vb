@@ -276,7 +276,7 @@ Public Class C_Grafico
       Dim valorY As Double
       Dim valorYOld As Double = 0
       Do
-        valorY = CDbl(YCoord * ytg2 + ya2)
+        valorY = YCoord * ytg2 + ya2
 
         ' Si f(x) = cte solo se pintará la pajin
 
@@ -307,15 +307,15 @@ Public Class C_Grafico
           nRows += 1.0!
 
 
-          YCoord = CDbl(YCoord + 1)
+          YCoord += 1
           ' Volver a presentación de 2 decimales
         Else
         End If
-        YCoord = CDbl(YCoord + 0.0005)
+        YCoord += 0.0005
 
         valorYOld = valorY
 
-      Loop While (CDbl(yBottom) + 1 >= Math.Round(YCoord))
+      Loop While (yBottom + 1 >= Math.Round(YCoord))
 
       gr.DrawString("dB", fnt, Brushes.Black, xLeft - 6 - 15, yBottom + 13)
 
@@ -332,7 +332,7 @@ Public Class C_Grafico
       valorYOld = 0
       Do
 
-        valorY = CDbl(X_Coor * xtg + xa)
+        valorY = X_Coor * xtg + xa
 
         If Math.Abs(valorYOld) > 0.05 Then
           valorY = Math.Round(valorY, 2)
@@ -397,7 +397,7 @@ Public Class C_Grafico
 
         gr.DrawString(valor, fnt, Brushes.Black, rctS, sf)
 
-        X_Coor = CDbl(xDiv * Loop1 + xLeft)
+        X_Coor = xDiv * Loop1 + xLeft
 
         valorYOld = valorY
       Loop While (Math.Round(X_Coor) <= xRight)
@@ -443,7 +443,7 @@ Public Class C_Grafico
         If Not (bSoloLosTítulos) Then
           Do
 
-            valorY = CDbl(YCoord * ytg2 + ya2)
+            valorY = YCoord * ytg2 + ya2
 
             gr.DrawLine(pn, CInt(xLeft), CInt(YCoord), CInt(xRight), CInt(YCoord))
 
@@ -465,7 +465,7 @@ Public Class C_Grafico
 
             valorYOld = valorY
 
-          Loop While (CDbl(yBottom) + 1 >= Math.Round(YCoord))
+          Loop While (yBottom + 1 >= Math.Round(YCoord))
 
         End If
 
@@ -482,7 +482,7 @@ Public Class C_Grafico
 
         Do
 
-          valorX = CDbl(X_Coor * xtg + xa)
+          valorX = X_Coor * xtg + xa
           If Math.Abs(valorYOld) > 0.05 Then
             valorX = Math.Round(valorX, 2)
           End If
@@ -621,8 +621,6 @@ Public Class C_Grafico
       ' Until bInit is set, nothing is drawn and True is returned.
       If Not WinSpectrum_III.bInit Then Return True
 
-      Dim pn As New Pen(Color.FromArgb(255, 208, 208, 208))
-
       Dim peakGain, y As Double
       Dim max As Double
       Dim iMax As Integer = -1
@@ -642,7 +640,6 @@ Public Class C_Grafico
 
       For nFr As Integer = 0 To vfr.Length - 1
 
-        Dim bMkr_Excontrado_in_span As Boolean = True
         Dim btwWnds_Of_Peak As Boolean = True
 
         ' Vemos si en la frecuencia actual hay peak
@@ -670,16 +667,13 @@ Public Class C_Grafico
           x = Double.NaN
           With vfr(nFr).vMarkers(i)
             Dim pts() As PointF = vfr(nFr).ptG
-            bMkr_Excontrado_in_span = True
 
             If .Tipo <> MarkerType.off Then
 
               For j As Integer = 0 To pts.Length - 1
-                Dim levelScale As Integer
-
                 ' For unit W the levels are scaled by 1e9 before the comparison and before
                 ' everything shown from them.
-                levelScale = CInt(If(vfr(nFr).Unit = Frequency.Unidades.W, 1000000000, 1))
+                Dim levelScale As Integer = If(vfr(nFr).Unit = Frequency.Unidades.W, 1000000000, 1)
 
                 If .Tipo = MarkerType.peak Then
                   If bPeaksEncontrados Then
@@ -715,20 +709,17 @@ Public Class C_Grafico
 
                     peakGain = pts(j).Y * levelScale
                     ' Conversiones de xdBm, sea lo que sea...
-                    Dim tst = peakGain
                     ' "maximum" maps the level to a fraction between minimum and maximum. If the
                     ' two are equal, the Double division gives NaN or infinity instead of
                     ' throwing. "db" makes the level relative to objFreq.maximum.
                     Select Case vfr(nFr).Normalization.ToLower
                       Case "maximum"
-                        tst = (tst - vfr(nFr).minimum) / (vfr(nFr).maximum - vfr(nFr).minimum)   ' Hay una incongruencia: maximum es realmente el minimo
+                        peakGain = (peakGain - vfr(nFr).minimum) / (vfr(nFr).maximum - vfr(nFr).minimum)   ' Hay una incongruencia: maximum es realmente el minimo
                       Case "db"
-                        tst = tst - (WinSpectrum_III.objFreq.maximum)
+                        peakGain -= WinSpectrum_III.objFreq.maximum
                       Case Else
 
                     End Select
-
-                    peakGain = tst
 
                   End If
                 Else
@@ -738,12 +729,11 @@ Public Class C_Grafico
 
                       peakGain = pts(j).Y * levelScale
 
-                      Dim tst = peakGain
                       Select Case vfr(nFr).Normalization.ToLower
                         Case "maximum"
-                          tst = (tst - WinSpectrum_III.objFreq.minimum) / (WinSpectrum_III.objFreq.maximum - WinSpectrum_III.objFreq.minimum)
+                          peakGain = (peakGain - WinSpectrum_III.objFreq.minimum) / (WinSpectrum_III.objFreq.maximum - WinSpectrum_III.objFreq.minimum)
                         Case "db"
-                          tst = tst - (WinSpectrum_III.objFreq.maximum)
+                          peakGain -= WinSpectrum_III.objFreq.maximum
                         Case Else
 
                       End Select
@@ -752,12 +742,10 @@ Public Class C_Grafico
                       Select Case vfr(nFr).Unit
                         Case Frequency.Unidades.dBmV
                           ' Conversiones de xdBm, sea lo que sea...
-                          tst = tst - WinSpectrum_III.objFreq.minimum
+                          peakGain -= WinSpectrum_III.objFreq.minimum
                         Case Frequency.Unidades.dBuV
-                          tst = tst - WinSpectrum_III.objFreq.minimum
+                          peakGain -= WinSpectrum_III.objFreq.minimum
                       End Select
-
-                      peakGain = tst
 
 
                       ' This inverts frequency = X * xtg + xa. With the figures in Inicio, 1.5e6
@@ -835,17 +823,7 @@ Public Class C_Grafico
             With vfr(nFr).vMarkers(i)
               If .Tipo <> MarkerType.off Then
 
-                Dim strDelta = ""
-                Dim ValorF As Double = .mkrGain
-
-                Select Case vfr(nFr).Normalization.ToLower
-                  Case "maximum"
-
-                  Case Else
-
-                End Select
-
-                strDelta = Dlg_Freq.FreqToStr(ValorF, False, False)
+                Dim strDelta As String = Dlg_Freq.FreqToStr(.mkrGain, False, False)
                 Dim b2 As New SolidBrush(WinSpectrum_III.paleta.graphBKGND)
                 ' The readout area is blanked first so that a repaint over grOld does not
                 ' overprint the previous text.
