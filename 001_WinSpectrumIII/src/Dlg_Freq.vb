@@ -89,12 +89,12 @@ Public Class Dlg_Freq
     ''' </summary>
     Public Function parseStartStop(ByRef startFr As Double, ByRef stopFr As Double) As Boolean
         Dim bRet As Boolean = False
-        Dim tcaCntr As TextBox()
+        Dim boxes As TextBox()
         Dim factor1 As Integer = 1, factor2 As Integer = 1
         Dim val As Double = 0
         Try
 
-            tcaCntr = {TbStartFr, TbStopFr}
+            boxes = {TbStartFr, TbStopFr}
 
             ' 1e9 fits in Integer (limit 2,147,483,647); the product with val is then done in
             ' Double. Hz keeps the factor at 1.
@@ -115,12 +115,12 @@ Public Class Dlg_Freq
                 factor2 = 1000
             End If
 
-            For cc As Integer = 0 To tcaCntr.Length - 1
+            For cc As Integer = 0 To boxes.Length - 1
                 val = 0
                 ' Parsed with the user culture, so the decimal separator follows the user's
                 ' setting.
-                If Double.TryParse(tcaCntr(cc).Text, WinSpectrum_III.numStyles, WinSpectrum_III.userCI, val) = False Then
-                    Me.LblMsg.Text = String.Format(Msg.GetMessage(22), tcaCntr(cc).Text)
+                If Double.TryParse(boxes(cc).Text, WinSpectrum_III.numStyles, WinSpectrum_III.userCI, val) = False Then
+                    Me.LblMsg.Text = String.Format(Msg.GetMessage(22), boxes(cc).Text)
                     Exit Function
                 End If
                 Select Case cc
@@ -135,7 +135,7 @@ Public Class Dlg_Freq
                 Exit Function
             End If
             If startFr < 0 OrElse stopFr <= startFr Then
-                Me.LblMsg.Text = String.Format(Msg.GetMessage(22), tcaCntr(0).Text & " " & Msg.GetMessage(27) & " " & tcaCntr(1).Text)
+                Me.LblMsg.Text = String.Format(Msg.GetMessage(22), boxes(0).Text & " " & Msg.GetMessage(27) & " " & boxes(1).Text)
                 Exit Function
             End If
 
@@ -154,13 +154,13 @@ Public Class Dlg_Freq
     ''' </summary>
     Public Function parseCenterBW(ByRef center As Double, ByRef BW As Double) As Boolean
         Dim bRet As Boolean = False
-        Dim bWs As TextBox()
+        Dim boxes As TextBox()
         Dim factor1 As Integer = 1, factor2 As Integer = 1
         Dim val As Double
 
         Try
 
-            bWs = {TbCenterFreq, TbBW}
+            boxes = {TbCenterFreq, TbBW}
 
             If RbGHz3.Checked Then
                 factor1 = 1000 * 1000 * 1000
@@ -179,9 +179,9 @@ Public Class Dlg_Freq
                 factor2 = 1
             End If
 
-            For cc As Integer = 0 To bWs.Length - 1
-                If Double.TryParse(bWs(cc).Text, WinSpectrum_III.numStyles, WinSpectrum_III.userCI, val) = False Then
-                    Me.LblMsg.Text = String.Format(Msg.GetMessage(22), bWs(0).Text & " " & Msg.GetMessage(27) & " " & bWs(1).Text)
+            For cc As Integer = 0 To boxes.Length - 1
+                If Double.TryParse(boxes(cc).Text, WinSpectrum_III.numStyles, WinSpectrum_III.userCI, val) = False Then
+                    Me.LblMsg.Text = String.Format(Msg.GetMessage(22), boxes(0).Text & " " & Msg.GetMessage(27) & " " & boxes(1).Text)
                     Exit Function
                 End If
                 Select Case cc
@@ -269,7 +269,7 @@ Public Class Dlg_Freq
     ''' Runs when a start or stop box, or one of its unit buttons, loses focus. Center and span are
     ''' derived from start and stop: 88 MHz to 108 MHz gives center 98 MHz and span 20 MHz.
     ''' </summary>
-    Private Sub tbStartStop_TextChanged(sender As Object, e As EventArgs) Handles TbStartFr.LostFocus, TbStopFr.LostFocus, RbGHz.LostFocus, RbMHz.LostFocus, RbKHz.LostFocus, RbGHz2.LostFocus, RbMHz2.LostFocus, RbKHz2.LostFocus, rbHz2.LostFocus, rbHz.LostFocus
+    Private Sub tbStartStop_LostFocus(sender As Object, e As EventArgs) Handles TbStartFr.LostFocus, TbStopFr.LostFocus, RbGHz.LostFocus, RbMHz.LostFocus, RbKHz.LostFocus, RbGHz2.LostFocus, RbMHz2.LostFocus, RbKHz2.LostFocus, rbHz2.LostFocus, rbHz.LostFocus
         Dim startFr As Double, stopFr As Double
         Try
             LblMsg.Text = ""
@@ -296,7 +296,7 @@ Public Class Dlg_Freq
     ''' <summary>
     ''' The reverse direction: center 100 MHz with span 20 MHz gives start 90 MHz and stop 110 MHz.
     ''' </summary>
-    Private Sub tbCenterBW_TextChanged(sender As Object, e As EventArgs) Handles TbCenterFreq.LostFocus, TbBW.LostFocus, RbGHz3.LostFocus, RbMHz3.LostFocus, RbKHz3.LostFocus, rbHz3.LostFocus, RbGHz4.LostFocus, RbMHz4.LostFocus, RbKHz4.LostFocus, rbHz4.LostFocus
+    Private Sub tbCenterBW_LostFocus(sender As Object, e As EventArgs) Handles TbCenterFreq.LostFocus, TbBW.LostFocus, RbGHz3.LostFocus, RbMHz3.LostFocus, RbKHz3.LostFocus, rbHz3.LostFocus, RbGHz4.LostFocus, RbMHz4.LostFocus, RbKHz4.LostFocus, rbHz4.LostFocus
         Dim center As Double, BW As Double
         Try
             LblMsg.Text = ""
@@ -308,8 +308,6 @@ Public Class Dlg_Freq
             If Not WinSpectrum_III.bInit Then
                 Exit Sub
             End If
-
-            bBorrar = False
 
             bBorrar = True
 
@@ -388,18 +386,14 @@ Public Class Dlg_Freq
             Set_WinSpectrum_III_objFreq(fr)
 
 
-            Dim factor As Integer = 1
             'Arrange rbs StartFr
             Select Case WinSpectrum_III.objFreq.startFr
                 Case Is >= 1000 * 1000 * 1000
                     RbGHz.Checked = True
-                    factor = 1000 * 1000 * 1000
                 Case Is >= 1000 * 1000
                     RbMHz.Checked = True
-                    factor = 1000 * 1000
                 Case Is >= 1000
                     RbKHz.Checked = True
-                    factor = 1000
                 Case Is > 0
                     rbHz.Checked = True
                 Case 0
@@ -409,28 +403,22 @@ Public Class Dlg_Freq
 
 
 
-            factor = 1
             'Arrange rbs StopFr
             Select Case WinSpectrum_III.objFreq.stopFr
                 Case Is >= 1000 * 1000 * 1000
                     RbGHz2.Checked = True
-                    factor = 1000 * 1000 * 1000
                 Case Is >= 1000 * 1000
                     RbMHz2.Checked = True
-                    factor = 1000 * 1000
                 Case Is >= 1000
                     RbKHz2.Checked = True
-                    factor = 1000
                 Case Is > 0
                     rbHz2.Checked = True
                 Case 0
-                    factor = 1000 * 1000
                     RbMHz2.Checked = True
             End Select
             TbStopFr.Text = FreqToStr(WinSpectrum_III.objFreq.stopFr, False, True)
 
 
-            factor = 1
 
             TbCenterFreq.Text = FreqToStr(WinSpectrum_III.objFreq.Center, False, True)
 
@@ -438,13 +426,10 @@ Public Class Dlg_Freq
             Select Case WinSpectrum_III.objFreq.Center
                 Case Is >= 1000 * 1000 * 1000
                     RbGHz3.Checked = True
-                    factor = 1000 * 1000 * 1000
                 Case Is >= 1000 * 1000
                     RbMHz3.Checked = True
-                    factor = 1000 * 1000
                 Case Is >= 1000
                     RbKHz3.Checked = True
-                    factor = 1000
                 Case Is > 0
                     rbHz3.Checked = True
                 Case 0
@@ -452,19 +437,15 @@ Public Class Dlg_Freq
             TbBW.Text = FreqToStr(WinSpectrum_III.objFreq.BW, False, True)
 
 
-            factor = 1
 
             'Arrange rbs Span
             Select Case WinSpectrum_III.objFreq.BW
                 Case Is >= 1000 * 1000 * 1000
                     RbGHz4.Checked = True
-                    factor = 1000 * 1000 * 1000
                 Case Is >= 1000 * 1000
                     RbMHz4.Checked = True
-                    factor = 1000 * 1000
                 Case Is >= 1000
                     RbKHz4.Checked = True
-                    factor = 1000
                 Case Is > 0
                     rbHz4.Checked = True
                 Case 0
@@ -542,7 +523,7 @@ Public Class Dlg_Freq
     ''' </summary>
     Public Function SetFromFields() As Frequency
         Dim center As Double, BW As Double
-        Dim sF As Double, [oF] As Double
+        Dim startFr As Double, stopFr As Double
         Dim objFreq As New Frequency
 
         Try
@@ -560,9 +541,9 @@ Public Class Dlg_Freq
                 objFreq.startFr = center - BW / 2
                 objFreq.stopFr = center + BW / 2
             End If
-            If TbStartFr.Text.Length <> 0 AndAlso parseStartStop(sF, [oF]) Then
-                objFreq.startFr = sF
-                objFreq.stopFr = [oF]
+            If TbStartFr.Text.Length <> 0 AndAlso parseStartStop(startFr, stopFr) Then
+                objFreq.startFr = startFr
+                objFreq.stopFr = stopFr
             End If
 
             If objFreq.maxGanancia <= objFreq.minGanancia Then
@@ -733,13 +714,7 @@ Public Class Dlg_Freq
     ''' and max -120 become max 0 and min -120. Then the view is refreshed and redrawn.
     ''' </summary>
     Public Sub UpdatePanel1()
-        Dim main As WinSpectrum_III
         Try
-            main = DirectCast(Me.Owner, WinSpectrum_III)
-
-            Dim sf As Double = WinSpectrum_III.objFreq.startFr
-            Dim [of] As Double = WinSpectrum_III.objFreq.stopFr
-
             Dim miny As Double = WinSpectrum_III.objFreq.minGanancia, MaxY As Double = WinSpectrum_III.objFreq.maxGanancia
 
             If miny > MaxY Then
@@ -759,7 +734,7 @@ Public Class Dlg_Freq
         End Try
     End Sub
 
-    Private Sub NumAverage_ValueChanged_1(sender As Object, e As EventArgs) Handles NumAverage.ValueChanged
+    Private Sub NumAverage_ValueChanged(sender As Object, e As EventArgs) Handles NumAverage.ValueChanged
         Try
             If WinSpectrum_III.objFreq Is Nothing Then
                 Exit Sub
@@ -775,7 +750,7 @@ Public Class Dlg_Freq
     ''' Applies both limits only when both parse and Up is above Bottom. When they parse but are out
     ''' of order, message 50 is shown and the stored limits stay.
     ''' </summary>
-    Private Sub tbUp_TextChanged(sender As Object, e As EventArgs) Handles tbBottom.LostFocus, tbUp.LostFocus
+    Private Sub tbUpBottom_LostFocus(sender As Object, e As EventArgs) Handles tbBottom.LostFocus, tbUp.LostFocus
         Dim bottomI As Double
         Dim upI As Double
 
@@ -812,7 +787,6 @@ Public Class Dlg_Freq
             If WinSpectrum_III.objFreq Is Nothing Then
                 Exit Sub
             End If
-            WinSpectrum_III.objFreq.nPts = WinSpectrum_III.objFreq.nPts
             WinSpectrum_III.objFreq.bRaw = ChkRaw.Checked
             mi.UpdateMeSafe("")
 
@@ -829,15 +803,15 @@ Public Class Dlg_Freq
     Private Sub BtnShift_Click(sender As Object, e As EventArgs) Handles BtnShiftPlus.Click, BtnShiftMinus.Click
         Try
             Dim txt As String = CType(sender, Button).Name.ToLower
-            Dim signedPoder As Integer = CInt(IIf(InStr(txt, "minus") <> 0, -1, 1))
+            Dim signedUnit As Integer = If(InStr(txt, "minus") <> 0, -1, 1)
             If RbShiftGHz.Checked Then
-                signedPoder *= 1000 * 1000 * 1000
+                signedUnit *= 1000 * 1000 * 1000
             ElseIf RbShiftMHz.Checked Then
-                signedPoder *= 1000 * 1000
+                signedUnit *= 1000 * 1000
             ElseIf RbShiftKHz.Checked Then
-                signedPoder *= 1000
+                signedUnit *= 1000
             End If
-            Dim shiftValue As Long = CLng(NumShift.Value * signedPoder)
+            Dim shiftValue As Long = CLng(NumShift.Value * signedUnit)
             If shiftValue > 0 Then
                 WinSpectrum_III.objFreq.startFr += shiftValue
                 WinSpectrum_III.objFreq.stopFr += shiftValue
@@ -919,7 +893,7 @@ Public Class Dlg_Freq
         WinSpectrum_III.objFreq.bSamplesCustom = ChkCustomSamples.Checked
     End Sub
 
-    Private Sub NumAjuste_ValueChanged(sender As Object, e As EventArgs) Handles NumOffset.ValueChanged
+    Private Sub NumOffset_ValueChanged(sender As Object, e As EventArgs) Handles NumOffset.ValueChanged
         WinSpectrum_III.objFreq.Offset = NumOffset.Value
         mi.BG()
     End Sub
@@ -964,7 +938,7 @@ Public Class Dlg_Freq
         WinSpectrum_III.objFreq.Repeat = NumRepeat.Value
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CB_Unit.SelectedIndexChanged
+    Private Sub CB_Unit_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CB_Unit.SelectedIndexChanged
         WinSpectrum_III.objFreq.Unit = CType(CB_Unit.SelectedIndex, Frequency.Unidades)
     End Sub
 
@@ -972,7 +946,7 @@ Public Class Dlg_Freq
         tinySA()
         WinSpectrum_III.objFreq.LNA = ChkLNA.Checked
     End Sub
-    Private Sub tbUp_TextChanged_1(sender As Object, e As EventArgs) Handles tbUp.LostFocus, tbBottom.LostFocus
+    Private Sub tbUpBottom_LostFocus_Quiet(sender As Object, e As EventArgs) Handles tbUp.LostFocus, tbBottom.LostFocus
         Dim s As String, up As Double, bottom As Double
         s = tbUp.Text
         If Not Double.TryParse(s, numStyle, WinSpectrum_III.userCI, up) Then Exit Sub
