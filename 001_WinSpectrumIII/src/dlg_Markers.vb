@@ -191,7 +191,6 @@ Public Class dlg_Markers
                     ctrl.Size = vControls(0)(i).Size
                     ctrl.Left = vControls(0)(i).Left
                     ctrl.Top = vControls(0)(i).Top + 50 * j
-                    ctrl = Nothing
 
                     ' The radio buttons sit at row indices 5 to 8, while rbs is only compared at
                     ' indices 0 to 3, so every copy, radio buttons included, is first added to the
@@ -247,59 +246,36 @@ Public Class dlg_Markers
             For i As Integer = 0 To vMkrLen - 1
                 ' objFreq.vMarkers needs at least vMkrLen entries.
                 Dim mk As Marker = objFreq.vMarkers(i)
-                Dim vcboxOnOff() As ComboBox = {CType(SelectControls(vControls(i), "CBoxOnOff", startOrContains.starts)(0), ComboBox)}
+                Dim cboxOnOff As ComboBox = CType(SelectControls(vControls(i), "CBoxOnOff", startOrContains.starts)(0), ComboBox)
                 If mk.Tipo = MarkerType.off Then
-                    vcboxOnOff(0).SelectedItem = "Off"
+                    cboxOnOff.SelectedItem = "Off"
                 ElseIf mk.Tipo = MarkerType.frequency Then
-                    vcboxOnOff(0).SelectedItem = "Frequency"
+                    cboxOnOff.SelectedItem = "Frequency"
                 ElseIf mk.Tipo = MarkerType.peak Then
-                    vcboxOnOff(0).SelectedItem = "Peak"
+                    cboxOnOff.SelectedItem = "Peak"
                 End If
 
                 'Conmutación a frecuencias (Se ha hecho con SelesctControls con lo que no hay tag en vTb
                 Dim vTb() As Control = SelectControls(vControls(i), "Tb", startOrContains.starts)
-                Dim vTb2 As New List(Of TextBox)
-                For j As Integer = 0 To vTb.Length - 1
-                    vTb2.Add(CType(vTb(j), TextBox))
-                Next
-                vTb2(0).Text = Dlg_Freq.FreqToStr(mk.InitialFr, False, False)
+                vTb(0).Text = Dlg_Freq.FreqToStr(mk.InitialFr, False, False)
                 ' Radio Buttons
                 Dim vrb() As Control = SelectControls(vControls(i), "rb", startOrContains.starts)
-                Dim vrb2 As New List(Of RadioButton)
-                For j As Integer = 0 To vrb.LongLength - 1
-                    vrb2.Add(CType(vrb(j), RadioButton))
-                Next
                 ' The unit follows the magnitude: 2.4e9 selects GHz, 433e6 MHz, 1500 kHz; zero or
                 ' negative falls back to MHz.
                 If mk.InitialFr >= 1000000000 Then
-                    Dim vrb3() As Control = SelectControls(vrb2.ToArray, "G", startOrContains.contains)
-                    Dim vrbC As New List(Of RadioButton)
-                    vrbC.Add(CType(vrb3(0), RadioButton))
-                    vrbC(0).Checked = True
+                    CType(SelectControls(vrb, "G", startOrContains.contains)(0), RadioButton).Checked = True
                 ElseIf mk.InitialFr >= 1000000 Then
 
-                    Dim vrb3() As Control = SelectControls(vrb2.ToArray, "M", startOrContains.contains)
-                    Dim vrbC As New List(Of RadioButton)
-                    vrbC.Add(CType(vrb3(0), RadioButton))
-                    vrbC(0).Checked = True
+                    CType(SelectControls(vrb, "M", startOrContains.contains)(0), RadioButton).Checked = True
                 ElseIf mk.InitialFr >= 1000 Then
 
-                    Dim vrb3() As Control = SelectControls(vrb2.ToArray, "K", startOrContains.contains)
-                    Dim vrbC As New List(Of RadioButton)
-                    vrbC.Add(CType(vrb3(0), RadioButton))
-                    vrbC(0).Checked = True
+                    CType(SelectControls(vrb, "K", startOrContains.contains)(0), RadioButton).Checked = True
                 ElseIf mk.InitialFr > 0 Then
                     ' Every unit name ends in "Hz", so the full "rbHz" prefix is needed to pick
                     ' the hertz button alone.
-                    Dim vrb3() As Control = SelectControls(vrb2.ToArray, "rbHz", startOrContains.contains)
-                    Dim vrbC As New List(Of RadioButton)
-                    vrbC.Add(CType(vrb3(0), RadioButton))
-                    vrbC(0).Checked = True
+                    CType(SelectControls(vrb, "rbHz", startOrContains.contains)(0), RadioButton).Checked = True
                 Else
-                    Dim vrb3() As Control = SelectControls(vrb2.ToArray, "M", startOrContains.contains)
-                    Dim vrbC As New List(Of RadioButton)
-                    vrbC.Add(CType(vrb3(0), RadioButton))
-                    vrbC(0).Checked = True
+                    CType(SelectControls(vrb, "M", startOrContains.contains)(0), RadioButton).Checked = True
 
                 End If
 
@@ -418,9 +394,8 @@ Public Class dlg_Markers
 
                 Dim mk As Marker = objFreq.vMarkers(i)
                 mk.iPto = i
-                Dim mkTmp As Integer = i
 
-                Dim vMkrCbox() As Control = SelectControls(lstCtrl.ToArray, "OnOff", startOrContains.contains, mkTmp)
+                Dim vMkrCbox() As Control = SelectControls(lstCtrl.ToArray, "OnOff", startOrContains.contains, i)
                 ' Exit Try skips the remaining markers and the delta update, and the function
                 ' still returns True.
                 If vMkrCbox.Length = 0 Then Exit Try
@@ -461,21 +436,20 @@ Public Class dlg_Markers
                 ' is used.
                 For j As Integer = 0 To Me.Controls.Count - 1
                     If Me.Controls(j).Name.StartsWith("Gr") Then
-                        If Me.Controls(j).Tag = mkTmp Then
+                        If Me.Controls(j).Tag = i Then
                             vGrBox.Add(CType(Me.Controls(j), GroupBox))
                         End If
                     End If
                 Next
 
-                Dim vGrBox2() As Control = {vGrBox(0)}
                 Dim lstgroupbox As New List(Of Control)
-                For Each ctrl As Control In vGrBox2(0).Controls
+                For Each ctrl As Control In vGrBox(0).Controls
                     lstgroupbox.Add(ctrl)
                 Next
 
                 ' Radio buttons live in the group box, not on the form, so they are searched among
                 ' its controls.
-                vMkrTb = SelectControls(lstgroupbox.ToArray, "rbG", startOrContains.starts, mkTmp)
+                vMkrTb = SelectControls(lstgroupbox.ToArray, "rbG", startOrContains.starts, i)
                 For j As Integer = 0 To vMkrTb.Length - 1
 
                     If vMkrTb(j).Tag = i.ToString Then
@@ -489,7 +463,7 @@ Public Class dlg_Markers
                 Next
 
                 If iEsc = -1 Then
-                    vMkrTb = SelectControls(lstgroupbox.ToArray, "rbM", startOrContains.starts, mkTmp)
+                    vMkrTb = SelectControls(lstgroupbox.ToArray, "rbM", startOrContains.starts, i)
                     For j As Integer = 0 To vMkrTb.Length - 1
 
                         If vMkrTb(j).Tag = i.ToString Then
@@ -503,7 +477,7 @@ Public Class dlg_Markers
                 End If
 
                 If iEsc = -1 Then
-                    vMkrTb = SelectControls(lstgroupbox.ToArray, "rbK", startOrContains.starts, mkTmp)
+                    vMkrTb = SelectControls(lstgroupbox.ToArray, "rbK", startOrContains.starts, i)
                     For j As Integer = 0 To vMkrTb.Length - 1
 
                         If vMkrTb(j).Tag = i.ToString Then
@@ -523,7 +497,7 @@ Public Class dlg_Markers
                 mk.InitialFr = dFr * iEsc
                 mk.Freq = dFr * iEsc
 
-                vMkrTb = SelectControls(lstCtrl.ToArray, "NumTolerance", startOrContains.starts, mkTmp)
+                vMkrTb = SelectControls(lstCtrl.ToArray, "NumTolerance", startOrContains.starts, i)
 
                 For j As Integer = 0 To vMkrTb.Length - 1
                     ' Cuidado con el Tag
