@@ -36,7 +36,6 @@ Public Class SpectrumVB
         ' The copy keeps the row fixed if the caller reuses its array.
         Me.newFFT = New PointF(newFFT.Length - 1) {}
         Array.Copy(newFFT, Me.newFFT, newFFT.Length)
-        Dim H As Integer = MiControl1Image.Height
         DrawWaterfall()
     End Sub
 
@@ -44,7 +43,6 @@ Public Class SpectrumVB
         ' Static keeps the last seen grid between calls, so an unchanged grid can be detected.
         Static ptGLast As PointF() = New PointF() {}
 
-        Dim oldHeight As Integer = 0
         ' newH starts at 0, so nothing is drawn until it is set to at least 50.
         If newH < 50 Then
             Return
@@ -80,7 +78,7 @@ Public Class SpectrumVB
         Using g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.Black)
             Dim lastX As Integer = -1
-            Dim lastPt = Nothing
+            Dim lastPt As PointF? = Nothing
             Dim y As Integer = 0
             Do
                 For Each p As PointF In newFFT
@@ -92,8 +90,8 @@ Public Class SpectrumVB
                         If lastPt IsNot Nothing Then
                             Dim range As Double = objFreq.stopFr - objFreq.startFr
                             Dim hzPerPixel As Double = range / MiControl1Image.Width
-                            p.X = lastPt.x + hzPerPixel
-                            p.Y = lastPt.y
+                            p.X = lastPt.Value.X + hzPerPixel
+                            p.Y = lastPt.Value.Y
                         Else
                             Continue For
                         End If
@@ -123,7 +121,6 @@ Public Class SpectrumVB
             Loop While y <= 0
         End Using
 
-        Dim translatePt As New PointF(0.0F, 0.0F) ''da igual makeTransform funciona
         ' moving is the height of the title strip; rows start just below it, or at the top when no
         ' strip is drawn.
         Dim moving As Integer = grf.yTop - 3
@@ -188,7 +185,7 @@ Public Class SpectrumVB
             Dim c As Integer = CInt(((dBm - objFreq.maxGanancia) * porRange))
             ' We use 0..240 for spectrum colours
             c = Max(0, Min(100, c)) ' pegado level 
-            Dim hue As Integer = CInt(((c + 0) / 100) * 360)
+            Dim hue As Integer = CInt(c / 100 * 360)
             hue = Max(0, Min(240, hue)) ' 0..240 basic colour range
             Dim saturation As Double = 1
             Dim value As Double = 1
