@@ -82,12 +82,10 @@ Public Class Dlg_Palette
     Private Sub BtnGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button0.Click, Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button11.Click
 
         Dim res As DialogResult
-        Dim ok As Boolean
         Dim btn As Control
         Dim oldColor As Color
 
         Try
-            ok = True
             btn = CType(sender, Control)
             ' The colour slot comes from the digits in the sender's name (Button10 gives 10), so
             ' renaming a Change button breaks its mapping.
@@ -124,9 +122,7 @@ Public Class Dlg_Palette
             res = ColorDialog1.ShowDialog()
 
             If res = DialogResult.OK Then
-                Dim cnt As Control = CType(sender, Control)
-                Dim mtch As Match = Regex.Match(cnt.Name, "\d+") 'Ejemplo para saber el indice del iesimo control
-                Dim index As Integer = Integer.Parse(mtch.Value)
+                Dim index As Integer = Integer.Parse(Regex.Match(btn.Name, "\d+").Value) 'Ejemplo para saber el indice del iesimo control
 
                 Dim newColor As Color = ColorDialog1.Color
                 ' Must list the same panels in the same order as the Load handler.

@@ -40,14 +40,11 @@ Imports System.Windows.Forms
     Public Function Open(Optional ByVal noms As String() = Nothing) As Boolean
         ' An open port is reused, so the device search only runs while closed.
         If xj.IsOpen Then Return True
-        Dim noms1() As String = noms
         If noms Is Nothing Then
             Form_Log.logfile(Nothing, "Connecting...")
             Dim connected As Boolean = USBClass.GetUSBDevice(frm1.VID, frm1.PID, frm1.DP, True)
             If (connected) Then
                 Form_Log.logfile(Nothing, "Connected...")
-                noms1 = New String(0) {frm1.DP.COMPort}
-
                 COMport = frm1.DP.COMPort
                 ' Collapses a doubled prefix, e.g. "COMCOM3" becomes "COM3".
                 COMport = Regex.Replace(COMport, "(?i)COM\s*COM", "COM")
@@ -90,15 +87,13 @@ Imports System.Windows.Forms
             SyncLock "rd"
                 ' Pinned so the buffer cannot move during the read.
                 Dim handle As GCHandle = GCHandle.Alloc(b, GCHandleType.Pinned)
-                Dim ptr As IntPtr = handle.AddrOfPinnedObject()
                 Dim rd As Integer
                 Try
                     rd = xj.Read(b, b.Length)
                 Finally
                     handle.Free()
                 End Try
-                If rd = 0 Then
-                Else
+                If rd <> 0 Then
                     ' Returns 1 when xj.Read returned non-zero, and 0 on error or exception
                     ' without setting the flag.
                     Read = 1
@@ -128,8 +123,6 @@ fic:
             ' Any exception stops all later reads and writes through the shared flag.
             bErr(5) = True
             Form_Log.logfile(ex, "")
-        Finally
-
         End Try
 
     End Function
@@ -149,10 +142,6 @@ fic:
         Catch ex As Exception
             bErr(6) = True
             Form_Log.logfile(ex, "")
-        Finally
-            Try
-            Catch ex As Exception
-            End Try
         End Try
 
     End Function
