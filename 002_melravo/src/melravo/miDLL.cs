@@ -88,7 +88,7 @@ namespace melravo
         public SP_INTERFACE_DEVICE_DATA(Int32 size)
         {
             cbSize = size;
-            InterfaceClassGuid = new Guid(); ;
+            InterfaceClassGuid = new Guid();
             Flags = 0;
             Reserved = 0;
         }
